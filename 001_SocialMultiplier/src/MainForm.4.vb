@@ -378,6 +378,10 @@ startagain:
                     chkPinterestRandomize.Checked = False
                 End If
 
+                If g_settings.ContainsKey("autorun") Then
+                    chkAutoRun.Checked = g_settings("autorun")
+                End If
+
                 fs.Close()
 
             Else

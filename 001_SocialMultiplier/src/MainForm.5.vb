@@ -248,6 +248,7 @@ Partial Public Class MainForm
             new_pinterest_profile.proxyport = npinterestprofile.txtProxyPort.Text.Trim
             new_pinterest_profile.proxyuser = npinterestprofile.txtProxyUser.Text.Trim
             new_pinterest_profile.proxypass = npinterestprofile.txtProxyPass.Text.Trim
+            new_pinterest_profile.username = npinterestprofile.txtUsername.Text.Trim
 
             'Store the new profile in the collection
             g_pinterest_profiles.Add(new_pinterest_profile.email, new_pinterest_profile)

@@ -400,12 +400,12 @@ Partial Public Class MainForm
             ShowStatus("")
             Exit Sub
         End If
-        If My.User.IsInRole(ApplicationServices.BuiltInRole.Administrator) Then
+        If My.User.IsInRole(Microsoft.VisualBasic.ApplicationServices.BuiltInRole.Administrator) Then
             g_status = status
             ShowStatus("Checking for updates...")
             Dim updater As New GetLatestVersion
             updater.Tool = "sm"
-            If (updater.Version() <> g_version) Then
+            If (updater.getLatestVersion() <> g_version) Then
                 If (File.Exists(Application.StartupPath & "\SMUpdate.exe")) Then
                     ShowStatus("Performing automatic update...")
                     Wait(2)

@@ -1,0 +1,102 @@
+' Test harness: every form lives on one UI thread; dialogs are answered as a user would answer them.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module Harness
+    Private m_host As Form
+    Public Root As String = FindRoot()
+
+    Private Function FindRoot() As String
+        Dim dir As String = AppDomain.CurrentDomain.BaseDirectory
+        While Not File.Exists(Path.Combine(dir, "stubs", "standin-data.txt"))
+            dir = Path.GetDirectoryName(dir.TrimEnd("/"c))
+        End While
+        Return dir
+    End Function
+
+    ''' <summary>Starts the stand-in web server on a free port and points this process and its children at it.</summary>
+    Public Function StartServer() As StandInWeb.Server
+        Dim server As StandInWeb.Server = StandInWeb.Server.Start(0, Path.Combine(Root, "stubs", "standin-data.txt"))
+        Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & server.Port)
+        Net.WebRequest.DefaultWebProxy = New Net.WebProxy("http://127.0.0.1:" & server.Port)
+        Return server
+    End Function
+
+    ''' <summary>Runs action on the one UI thread that all the tests' forms live on.</summary>
+    Public Sub OnUI(ByVal action As Action)
+        If m_host Is Nothing Then
+            Dim ready As New Threading.ManualResetEvent(False)
+            Dim t As New Threading.Thread(Sub()
+                                              m_host = New Form
+                                              Dim handle As IntPtr = m_host.Handle
+                                              ready.Set()
+                                              Application.Run()
+                                          End Sub)
+            t.SetApartmentState(Threading.ApartmentState.STA)
+            t.IsBackground = True
+            t.Start()
+            ready.WaitOne()
+        End If
+        Dim failure As Exception = Nothing
+        m_host.Invoke(Sub()
+                          Try
+                              action()
+                          Catch ex As Exception
+                              failure = ex
+                          End Try
+                      End Sub)
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    ''' <summary>When an open form fits, runs act on it once (a modal dialog is answered this way).</summary>
+    Public Sub WhenShown(ByVal fits As Func(Of Form, Boolean), ByVal act As Action(Of Form))
+        Dim tim As New Timer With {.Interval = 100}
+        AddHandler tim.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                     If f.Visible AndAlso fits(f) Then
+                                         tim.Stop()
+                                         act(f)
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        tim.Start()
+    End Sub
+
+    Public Sub WhenShown(Of T As Form)(ByVal act As Action(Of T))
+        WhenShown(Function(f) TypeOf f Is T, Sub(f) act(CType(f, T)))
+    End Sub
+
+    ''' <summary>Answers the next message box with the given button.</summary>
+    Public Sub AnswerMessageBox(ByVal answer As DialogResult)
+        WhenShown(Function(f) f.GetType.Name = "MessageBoxForm", Sub(f) f.DialogResult = answer)
+    End Sub
+
+    ''' <summary>Resets the globals as a new process has them; with wipe, empties the data folder too.</summary>
+    Public Sub ResetData(ByVal wipe As Boolean)
+        If wipe Then
+            For Each f As String In Directory.GetFiles(Application.LocalUserAppDataPath)
+                File.Delete(f)
+            Next
+        End If
+        g_settings = New Hashtable
+        g_pinterest_profiles = New Hashtable
+        g_pinterest_schedules = New ArrayList
+        g_pinterest_autopins = New ArrayList
+        g_pinterest_invites = New ArrayList
+        g_loading = True
+        g_runquietly = True
+        g_overloaded = False
+    End Sub
+
+    ''' <summary>Starts the main window as the program does, with its timers held still.</summary>
+    Public Function StartMainForm(Optional ByVal wipe As Boolean = True) As MainForm
+        ResetData(wipe)
+        Dim f As New MainForm
+        f.Show()
+        f.timSchedules.Enabled = False
+        f.timPinSchedule.Enabled = False
+        f.timInvites.Enabled = False
+        f.timAutoRun.Enabled = False
+        Return f
+    End Function
+End Module
