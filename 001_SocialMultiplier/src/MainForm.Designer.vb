@@ -433,10 +433,9 @@ Partial Class MainForm
         'Label3
         '
         Me.Label3.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Label3.AutoSize = True
         Me.Label3.Location = New System.Drawing.Point(730, 75)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(125, 13)
+        Me.Label3.Size = New System.Drawing.Size(250, 15)
         Me.Label3.TabIndex = 22
         Me.Label3.Text = "Application Speed"
         '
@@ -452,30 +451,27 @@ Partial Class MainForm
         'Label6
         '
         Me.Label6.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Label6.AutoSize = True
         Me.Label6.Location = New System.Drawing.Point(730, 138)
         Me.Label6.Name = "Label6"
-        Me.Label6.Size = New System.Drawing.Size(48, 13)
+        Me.Label6.Size = New System.Drawing.Size(60, 15)
         Me.Label6.TabIndex = 23
         Me.Label6.Text = "Slower"
         '
         'Label7
         '
         Me.Label7.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Label7.AutoSize = True
-        Me.Label7.Location = New System.Drawing.Point(940, 138)
+        Me.Label7.Location = New System.Drawing.Point(920, 138)
         Me.Label7.Name = "Label7"
-        Me.Label7.Size = New System.Drawing.Size(48, 13)
+        Me.Label7.Size = New System.Drawing.Size(60, 15)
         Me.Label7.TabIndex = 24
         Me.Label7.Text = "Faster"
         '
         'Label4
         '
         Me.Label4.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Label4.AutoSize = True
         Me.Label4.Location = New System.Drawing.Point(730, 172)
         Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(146, 13)
+        Me.Label4.Size = New System.Drawing.Size(145, 15)
         Me.Label4.TabIndex = 25
         Me.Label4.Text = "Max Follows per Hour"
         '
@@ -493,10 +489,9 @@ Partial Class MainForm
         'Label5
         '
         Me.Label5.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Label5.AutoSize = True
         Me.Label5.Location = New System.Drawing.Point(730, 202)
         Me.Label5.Name = "Label5"
-        Me.Label5.Size = New System.Drawing.Size(97, 13)
+        Me.Label5.Size = New System.Drawing.Size(145, 15)
         Me.Label5.TabIndex = 26
         Me.Label5.Text = "Max CPU Usage"
         '
@@ -514,20 +509,18 @@ Partial Class MainForm
         'Label9
         '
         Me.Label9.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Label9.AutoSize = True
         Me.Label9.Location = New System.Drawing.Point(943, 202)
         Me.Label9.Name = "Label9"
-        Me.Label9.Size = New System.Drawing.Size(13, 13)
+        Me.Label9.Size = New System.Drawing.Size(20, 15)
         Me.Label9.TabIndex = 27
         Me.Label9.Text = "%"
         '
         'Label8
         '
         Me.Label8.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Label8.AutoSize = True
         Me.Label8.Location = New System.Drawing.Point(730, 232)
         Me.Label8.Name = "Label8"
-        Me.Label8.Size = New System.Drawing.Size(118, 13)
+        Me.Label8.Size = New System.Drawing.Size(145, 15)
         Me.Label8.TabIndex = 28
         Me.Label8.Text = "Max Memory Usage"
         '
@@ -545,20 +538,18 @@ Partial Class MainForm
         'Label10
         '
         Me.Label10.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Label10.AutoSize = True
         Me.Label10.Location = New System.Drawing.Point(943, 232)
         Me.Label10.Name = "Label10"
-        Me.Label10.Size = New System.Drawing.Size(13, 13)
+        Me.Label10.Size = New System.Drawing.Size(20, 15)
         Me.Label10.TabIndex = 29
         Me.Label10.Text = "%"
         '
         'chkPinterestRandomize
         '
         Me.chkPinterestRandomize.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.chkPinterestRandomize.AutoSize = True
         Me.chkPinterestRandomize.Location = New System.Drawing.Point(730, 268)
         Me.chkPinterestRandomize.Name = "chkPinterestRandomize"
-        Me.chkPinterestRandomize.Size = New System.Drawing.Size(188, 17)
+        Me.chkPinterestRandomize.Size = New System.Drawing.Size(250, 20)
         Me.chkPinterestRandomize.TabIndex = 17
         Me.chkPinterestRandomize.Text = "Randomize schedule order"
         Me.chkPinterestRandomize.UseVisualStyleBackColor = True
@@ -566,10 +557,9 @@ Partial Class MainForm
         'chkAutoUpdate
         '
         Me.chkAutoUpdate.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.chkAutoUpdate.AutoSize = True
         Me.chkAutoUpdate.Location = New System.Drawing.Point(730, 293)
         Me.chkAutoUpdate.Name = "chkAutoUpdate"
-        Me.chkAutoUpdate.Size = New System.Drawing.Size(223, 17)
+        Me.chkAutoUpdate.Size = New System.Drawing.Size(250, 20)
         Me.chkAutoUpdate.TabIndex = 18
         Me.chkAutoUpdate.Text = "Automatically install updates"
         Me.chkAutoUpdate.UseVisualStyleBackColor = True
@@ -577,10 +567,9 @@ Partial Class MainForm
         'chkAutoRun
         '
         Me.chkAutoRun.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.chkAutoRun.AutoSize = True
         Me.chkAutoRun.Location = New System.Drawing.Point(730, 318)
         Me.chkAutoRun.Name = "chkAutoRun"
-        Me.chkAutoRun.Size = New System.Drawing.Size(146, 17)
+        Me.chkAutoRun.Size = New System.Drawing.Size(250, 20)
         Me.chkAutoRun.TabIndex = 19
         Me.chkAutoRun.Text = "Auto-run schedules"
         Me.chkAutoRun.UseVisualStyleBackColor = True
@@ -588,10 +577,9 @@ Partial Class MainForm
         'chkDebug
         '
         Me.chkDebug.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.chkDebug.AutoSize = True
         Me.chkDebug.Location = New System.Drawing.Point(730, 343)
         Me.chkDebug.Name = "chkDebug"
-        Me.chkDebug.Size = New System.Drawing.Size(307, 17)
+        Me.chkDebug.Size = New System.Drawing.Size(250, 20)
         Me.chkDebug.TabIndex = 30
         Me.chkDebug.Text = "Debug mode (show all work on the Web tab)"
         Me.chkDebug.UseVisualStyleBackColor = True
