@@ -640,7 +640,7 @@ Partial Public Class MainForm
             ' 75 percent in use.
             mem_now = 100 - Math.Round(mem_avail / mem_total * 100)
             statusMem.Text = "Memory " & mem_now.ToString & "%"
-            ' Whichever check runs last sets the final value of g_overloaded.
+            ' Either check past its limit leaves g_overloaded set.
             If mem_now > g_settings("max_mem") Then
                 statusMem.ForeColor = Color.Red
                 g_overloaded = True
@@ -653,7 +653,6 @@ Partial Public Class MainForm
                 End If
             Else
                 statusMem.ForeColor = Color.Green
-                g_overloaded = False
             End If
         Catch ex
         End Try

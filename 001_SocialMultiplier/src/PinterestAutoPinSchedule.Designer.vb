@@ -376,7 +376,6 @@ Partial Class PinterestAutoPinSchedule
         '
         Me.imgList2.ImageStream = CType(resources.GetObject("imgList2.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.imgList2.TransparentColor = System.Drawing.Color.Transparent
-        Me.imgList2.Images.SetKeyName(0, "branch_element.ico")
         '
         'StatusStrip1
         '
