@@ -88,9 +88,10 @@ Public Class BulkPinModification
 
                             For Each p As HtmlElement In div.GetElementsByTagName("p")
                                 ' A pin is opened for editing only when the HTML of a
-                                ' "pinDescription" paragraph contains the find text, whichever
+                                ' "pinDescription" paragraph contains the find text (in any case unless
+                                ' Case Sensitive is ticked), whichever
                                 ' Replace In choice is selected.
-                                If p.GetAttribute("className") Is Nothing = False AndAlso p.GetAttribute("className") = "pinDescription" AndAlso p.InnerHtml.IndexOf(txtFind.Text) > -1 Then
+                                If p.GetAttribute("className") Is Nothing = False AndAlso p.GetAttribute("className") = "pinDescription" AndAlso InStr(p.InnerHtml, txtFind.Text, If(chkCaseSensitive.Checked, CompareMethod.Binary, CompareMethod.Text)) > 0 Then
                                     For Each button As HtmlElement In div.GetElementsByTagName("button")
                                         If button.GetAttribute("className") Is Nothing = False AndAlso button.GetAttribute("className").IndexOf("editPin") > -1 Then
                                             button.InvokeMember("click")

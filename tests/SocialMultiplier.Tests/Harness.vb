@@ -100,3 +100,78 @@ Public Module Harness
         Return f
     End Function
 End Module
+
+''' <summary>Helpers for the auto-pin, bulk, settings, update and support tests.</summary>
+Public Module Harness6
+    ''' <summary>Adds the stand-in's tester account as the program keeps it and selects it.</summary>
+    Public Function AddTester(ByVal f As MainForm) As String
+        Dim p As New PinterestProfile With {.email = "tester@example.com", .password = "secret", .username = "tester"}
+        g_pinterest_profiles(p.email) = p
+        f.cboPinterestProfile.Items.Add(p.email)
+        f.cboPinterestProfile.SelectedIndex = 0
+        Return p.email
+    End Function
+
+    ''' <summary>Lets the UI thread run (timers, page loads) until done() or the timeout.</summary>
+    Public Function PumpUntil(ByVal done As Func(Of Boolean), Optional ByVal seconds As Integer = 90) As Boolean
+        Dim until As Date = Now.AddSeconds(seconds)
+        While Not done() AndAlso Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Return done()
+    End Function
+
+    ''' <summary>The program's data folder when it runs as its own process with XDG_DATA_HOME=dataHome.</summary>
+    Public Function ProgramDataPath(ByVal dataHome As String) As String
+        Dim a As Reflection.Assembly = GetType(MainForm).Assembly
+        Return Path.Combine(dataHome, CType(Attribute.GetCustomAttribute(a, GetType(Reflection.AssemblyCompanyAttribute)), Reflection.AssemblyCompanyAttribute).Company,
+                            CType(Attribute.GetCustomAttribute(a, GetType(Reflection.AssemblyProductAttribute)), Reflection.AssemblyProductAttribute).Product,
+                            CType(Attribute.GetCustomAttribute(a, GetType(Reflection.AssemblyInformationalVersionAttribute)), Reflection.AssemblyInformationalVersionAttribute).InformationalVersion)
+    End Function
+
+    ''' <summary>Copies build/ to a new temp folder, so a run there cannot overwrite the real build.</summary>
+    Public Function CopyBuild() As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "smbuild-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(dir)
+        For Each f As String In Directory.GetFiles(Path.Combine(Root, "build"))
+            File.Copy(f, Path.Combine(dir, Path.GetFileName(f)))
+        Next
+        Return dir
+    End Function
+
+    ''' <summary>Starts a program under mono with this process's environment (stubs/env.sh, http_proxy) and dataHome.</summary>
+    Public Function StartProgram(ByVal exe As String, ByVal args As String, ByVal dataHome As String) As Diagnostics.Process
+        Dim psi As New Diagnostics.ProcessStartInfo("mono", """" & exe & """ " & args) With {.UseShellExecute = False}
+        psi.EnvironmentVariables("XDG_DATA_HOME") = dataHome
+        Return Diagnostics.Process.Start(psi)
+    End Function
+
+    ''' <summary>Closes the windows a test left open, so the next test's WhenShown cannot act on them.</summary>
+    Public Sub CloseAll()
+        OnUI(Sub()
+                 For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList
+                     f.Close()
+                 Next
+             End Sub)
+    End Sub
+
+    ''' <summary>A control and all the controls inside it.</summary>
+    Public Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Return {c}.Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) AllControls(x)))
+    End Function
+
+    ''' <summary>The ids of running processes whose command line holds text.</summary>
+    Public Function ProcessesWith(ByVal text As String) As List(Of Integer)
+        Dim ids As New List(Of Integer)
+        For Each d As String In Directory.GetDirectories("/proc")
+            Dim id As Integer
+            If Not Integer.TryParse(Path.GetFileName(d), id) OrElse id = Diagnostics.Process.GetCurrentProcess.Id Then Continue For
+            Try
+                If File.ReadAllText(Path.Combine(d, "cmdline")).Replace(ChrW(0), " ").Contains(text) Then ids.Add(id)
+            Catch ex As Exception
+            End Try
+        Next
+        Return ids
+    End Function
+End Module

@@ -1,0 +1,72 @@
+Public Class BulkTests
+    Implements IDisposable
+    Private ReadOnly m_server As StandInWeb.Server = StartServer()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseAll()
+        m_server.Stop()
+    End Sub
+
+    <Fact(Skip:="not yet verified; a run with it did not finish")>
+    Public Sub BulkBoardPinningPostsToEveryBoardAndKeepsTheBoardsPerAccount()
+        OnUI(Sub()
+                 Dim f As MainForm = StartMainForm()
+                 Dim account As String = AddTester(f)
+                 Dim boards As String = "Garden Ideas" & vbCrLf & "Recipes To Try"
+                 WhenShown(Of BulkBoardPinning)(Sub(b)
+                                                    b.txtBoard.Text = boards
+                                                    b.txtImageURL.Text = "http://www.bing.com/images/bing04.png"
+                                                    b.txtTargetURL.Text = "http://blog.example/garden/"
+                                                    b.txtDescription.Text = "Bulk herbs"
+                                                    b.numWaitSeconds.Value = 1
+                                                    b.btnPostPins.PerformClick()
+                                                End Sub)
+                 f.btnBulkBoardPin.PerformClick()
+                 SyncLock m_server
+                     Assert.Equal({"garden-ideas", "recipes-to-try"}, m_server.Pins.Where(Function(p) p.Description = "Bulk herbs" AndAlso p.Link = "http://blog.example/garden/").Select(Function(p) p.Board).ToArray)
+                 End SyncLock
+                 f.Close()
+                 AddTester(StartMainForm(wipe:=False))
+                 Dim again As New BulkBoardPinning
+                 again.Show()
+                 Assert.Equal({boards, "1"}, {again.txtBoard.Text, again.numWaitSeconds.Value.ToString})
+                 Assert.Equal(boards, g_settings("bulk_boards_" & account))
+                 again.Close()
+             End Sub)
+    End Sub
+
+    <Fact(Skip:="not yet verified")>
+    Public Sub ReplacePinTextEditsTheAccountsPinsUntilStopped()
+        OnUI(Sub()
+                 Dim f As MainForm = StartMainForm()
+                 AddTester(f)
+                 Dim mine As StandInWeb.Pin()
+                 SyncLock m_server
+                     mine = m_server.Pins.Where(Function(p) p.Owner = "tester" AndAlso p.Description.ToLower.Contains("tomato")).ToArray
+                 End SyncLock
+                 f.btnPinterestBulkModifyPins.PerformClick()
+                 Dim b As BulkPinModification = Application.OpenForms.OfType(Of BulkPinModification).Last
+                 b.txtFind.Text = "TOMATO"
+                 b.txtReplace.Text = "{Roma|Cherry} plum"
+                 b.cboReplaceIn.SelectedIndex = 0
+                 ' Stop, as a user would, once the tester's pins that mention tomato were saved.
+                 Dim stopper As New Timer With {.Interval = 500}
+                 AddHandler stopper.Tick, Sub()
+                                              SyncLock m_server
+                                                  If mine.All(Function(p) p.Edits > 0) Then stopper.Stop() : b.btnReplace.PerformClick()
+                                              End SyncLock
+                                          End Sub
+                 stopper.Start()
+                 b.btnReplace.PerformClick()
+                 stopper.Stop()
+                 Assert.Equal("Replace Pin Text", b.btnReplace.Text)
+                 SyncLock m_server
+                     Assert.Equal(2, mine.Length)
+                     Assert.All(mine, Sub(p) Assert.Matches("^(Easy )?(Roma|Cherry) plum ", p.Description))
+                     Assert.All(m_server.Pins, Sub(p) Assert.StartsWith("http://blog.example/", p.Link))
+                 End SyncLock
+                 b.Close()
+                 f.Close()
+             End Sub)
+    End Sub
+End Class

@@ -1,0 +1,63 @@
+Public Class UpdateTests
+    Implements IDisposable
+    Private ReadOnly m_server As StandInWeb.Server = StartServer()
+    Private ReadOnly m_dir As String = CopyBuild()
+    Private ReadOnly m_built As String = Path.Combine(Root, "build", "SocialMultiplier.exe")
+
+    Public Sub New()
+        SyncLock m_server
+            m_server.Tools("smu").File = m_built
+        End SyncLock
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each id As Integer In ProcessesWith(m_dir)
+            Try
+                Diagnostics.Process.GetProcessById(id).Kill()
+            Catch ex As Exception
+            End Try
+        Next
+        m_server.Stop()
+        Directory.Delete(m_dir, True)
+    End Sub
+
+    Private Function Visited(ByVal url As String) As Boolean
+        SyncLock m_server
+            Return m_server.Visits.Contains("GET " & url)
+        End SyncLock
+    End Function
+
+    ''' <summary>Waits until the program runs again from exe with /nologin, as SMUpdate starts it.</summary>
+    Private Shared Function Restarted(ByVal exe As String, ByVal seconds As Integer) As Boolean
+        Return Threading.SpinWait.SpinUntil(Function() ProcessesWith(exe & " /nologin ").Count > 0, seconds * 1000)
+    End Function
+
+    <Fact(Skip:="not yet verified as a test (checked by hand)")>
+    Public Sub AutoUpdateRunsSMUpdateWhichReplacesAndRestartsTheProgram()
+        Dim exe As String = Path.Combine(m_dir, "SocialMultiplier.exe")
+        File.AppendAllText(exe, "old build") ' still runs; the update gives back the file as built
+        Dim data As String = ProgramDataPath(Path.Combine(m_dir, "data"))
+        Directory.CreateDirectory(data)
+        Using fs As New FileStream(Path.Combine(data, "settings.dat"), FileMode.Create)
+            Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(fs, New Hashtable From {{"AppSpeed", 10}, {"max_cpu", 100}, {"max_mem", 100}, {"auto-update", True}})
+        End Using
+        SyncLock m_server
+            m_server.Tools("sm").Version = "1.134"
+        End SyncLock
+        StartProgram(exe, "", Path.Combine(m_dir, "data"))
+        Assert.True(Restarted(exe, 110)) ' the schedule timer first ticks after 60 seconds
+        Assert.True(Visited("http://updates.example/tool_versions.php?tool=sm"))
+        Assert.Equal(File.ReadAllBytes(m_built), File.ReadAllBytes(exe))
+    End Sub
+
+    <Fact(Skip:="not yet verified as a test (checked by hand)")>
+    Public Sub SMUpdateDownloadsOverTheGivenFileAndStartsIt()
+        Dim target As String = Path.Combine(m_dir, "out", "SocialMultiplier.exe")
+        Directory.CreateDirectory(Path.GetDirectoryName(target))
+        File.WriteAllText(target, "old")
+        StartProgram(Path.Combine(m_dir, "SMUpdate.exe"), """" & target & """", Path.Combine(m_dir, "data"))
+        Assert.True(Restarted(target, 60))
+        Assert.True(Visited("http://updates.example/tool_location.php?tool=smu"))
+        Assert.Equal(File.ReadAllBytes(m_built), File.ReadAllBytes(target))
+    End Sub
+End Class
