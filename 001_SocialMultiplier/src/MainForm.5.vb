@@ -355,10 +355,10 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub wbWeb2_ProgressChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserProgressChangedEventArgs) Handles wbWeb2.ProgressChanged
-        ' Document is Nothing before the first page loads; after that the address box follows
+        ' Url is Nothing before the first page loads; after that the address box follows
         ' redirects and link clicks as the page loads.
-        If Not wbWeb2.Document Is Nothing Then
-            txtUrl.Text = wbWeb2.Document.Url.ToString
+        If Not wbWeb2.Url Is Nothing Then
+            txtUrl.Text = wbWeb2.Url.ToString
         End If
     End Sub
 
@@ -450,7 +450,7 @@ Partial Public Class MainForm
                     SavePinterestSchedules()
 
                     'Run the scheduled task in its own process rather than in this main program
-                    proc = Process.Start("""" & Application.ExecutablePath & """", "/runpinterest " & i)
+                    proc = Process.Start(Application.ExecutablePath, "/runpinterest " & i)
                     ' Lower priority keeps the child from starving this UI and the resource
                     ' monitor.
                     proc.PriorityClass = ProcessPriorityClass.BelowNormal
@@ -599,7 +599,7 @@ Partial Public Class MainForm
                     SavePinterestInvites()
 
                     'Run the scheduled task in its own process rather than in this main program
-                    proc = Process.Start("""" & Application.ExecutablePath & """", "/runinvite " & i)
+                    proc = Process.Start(Application.ExecutablePath, "/runinvite " & i)
                     proc.PriorityClass = ProcessPriorityClass.BelowNormal
                     Dim startdate As DateTime = Now
                     Wait(5)

@@ -18,7 +18,7 @@ Partial Public Class MainForm
                 g_status = status
                 RunPinterestSchedule(objSchedule)
             Else
-                Process.Start("""" & Application.ExecutablePath & """", "/runpinterest " & lvwPinterestSchedule.SelectedIndices(0))
+                Process.Start(Application.ExecutablePath, "/runpinterest " & lvwPinterestSchedule.SelectedIndices(0))
             End If
         End If
 
@@ -367,7 +367,7 @@ Partial Public Class MainForm
                 g_status = status
                 RunPinterestGroupInvite(lvwPinterestInvites.SelectedIndices(0), objSchedule)
             Else
-                Process.Start("""" & Application.ExecutablePath & """", "/runinvite " & lvwPinterestInvites.SelectedIndices(0))
+                Process.Start(Application.ExecutablePath, "/runinvite " & lvwPinterestInvites.SelectedIndices(0))
             End If
         End If
     End Sub

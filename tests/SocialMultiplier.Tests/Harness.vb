@@ -100,3 +100,53 @@ Public Module Harness
         Return f
     End Function
 End Module
+
+' Issue 5 helpers: profiles, message box text, and the program started as its own process.
+Public Module Harness5
+    ''' <summary>Adds a profile as the New Profile dialog leaves it, saved and selected.</summary>
+    Public Sub AddProfile(ByVal f As MainForm, ByVal email As String, ByVal password As String, ByVal username As String)
+        g_pinterest_profiles(email) = New PinterestProfile With {.email = email, .password = password, .username = username}
+        SavePinterestProfiles()
+        f.cboPinterestProfile.Items.Add(email)
+        f.cboPinterestProfile.SelectedItem = email
+    End Sub
+
+    ''' <summary>The message of one of Mono's message box forms.</summary>
+    Public Function MessageBoxText(ByVal box As Form) As String
+        Return CStr(box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+    End Function
+
+    ''' <summary>Where SocialMultiplier.exe, started with XDG_DATA_HOME = home, keeps its data (its Application.LocalUserAppDataPath).</summary>
+    Public Function ProgramDataPath(ByVal home As String) As String
+        Dim a As Reflection.Assembly = GetType(MainForm).Assembly
+        Dim company = CType(Attribute.GetCustomAttribute(a, GetType(Reflection.AssemblyCompanyAttribute)), Reflection.AssemblyCompanyAttribute).Company
+        Dim product = CType(Attribute.GetCustomAttribute(a, GetType(Reflection.AssemblyProductAttribute)), Reflection.AssemblyProductAttribute).Product
+        Dim info = CType(Attribute.GetCustomAttribute(a, GetType(Reflection.AssemblyInformationalVersionAttribute)), Reflection.AssemblyInformationalVersionAttribute)
+        Return Path.Combine(home, company, product, If(info Is Nothing, a.GetName.Version.ToString, info.InformationalVersion))
+    End Function
+
+    ''' <summary>Starts build/SocialMultiplier.exe as stubs/start.sh does, pointed at server, with this process's data files copied to its own new data folder.</summary>
+    Public Function StartProgram(ByVal server As StandInWeb.Server, ByVal args As String, ByVal home As String) As Process
+        Directory.CreateDirectory(ProgramDataPath(home))
+        For Each f As String In Directory.GetFiles(Application.LocalUserAppDataPath, "*.dat")
+            File.Copy(f, Path.Combine(ProgramDataPath(home), Path.GetFileName(f)), True)
+        Next
+        Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(Root, "build", "SocialMultiplier.exe") & """ " & args) With {.UseShellExecute = False}
+        psi.EnvironmentVariables("XDG_DATA_HOME") = home
+        psi.EnvironmentVariables("http_proxy") = "http://127.0.0.1:" & server.Port
+        psi.EnvironmentVariables("MONO_BROWSER_ENGINE") = "webkit"
+        psi.EnvironmentVariables("MONO_PATH") = Path.Combine(Root, "stubs", "mono-webkit", "bin", "Debug", "net48")
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        Return Process.Start(psi)
+    End Function
+
+    ''' <summary>Pumps the UI until done() holds or seconds pass.</summary>
+    Public Function WaitFor(ByVal done As Func(Of Boolean), ByVal seconds As Integer) As Boolean
+        Dim until As Date = Now.AddSeconds(seconds)
+        While Not done() AndAlso Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
+        Return done()
+    End Function
+End Module

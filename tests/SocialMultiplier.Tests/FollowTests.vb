@@ -1,0 +1,55 @@
+Public Class FollowTests
+    Implements IDisposable
+    Private ReadOnly m_server As StandInWeb.Server = StartServer()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_server.Stop()
+    End Sub
+
+    Private Function Follows(ByVal name As String) As String()
+        SyncLock m_server
+            Return m_server.FindUser(name).Follows.ToArray
+        End SyncLock
+    End Function
+
+    <Fact>
+    Public Sub FollowSkipsUsersAlreadyFollowedAndStopsAtTheHourlyCap()
+        OnUI(Sub()
+                 Dim f As MainForm = StartMainForm()
+                 AddProfile(f, "tester@example.com", "secret", "tester")
+                 f.numPinterestMaxFollows.Value = 3
+                 f.txtPinterestKeywords.Text = "vegetable"
+                 f.btnPinterestFind.PerformClick()
+                 f.lvwPinterestBoards.Items(0).Selected = True
+                 f.btnPinterestFollow.PerformClick()
+                 Assert.Equal("(tester@example.com) Max follows reached for this hour [3]", f.status.Text)
+                 Assert.Equal(New String() {"alice", "user0102", "user0104", "user0113", "user0201", "user0106", "user0105", "user0103"}, Follows("tester"))
+                 Assert.Equal(3, g_settings("lasthourcount_tester@example.com"))
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UnfollowRemovesNonFollowersPastTheNewest2000UpToTheNumberAskedAndRefusesMoreThan500()
+        OnUI(Sub()
+                 Dim f As MainForm = StartMainForm()
+                 AddProfile(f, "heavy@example.com", "secret", "heavy")
+                 Dim answer As String = "501"
+                 Dim ask As Action = Sub() WhenShown(Function(m) m.Text = "Max Unfollows", Sub(m)
+                                                                                            m.Controls.OfType(Of TextBox).First.Text = answer
+                                                                                            m.DialogResult = DialogResult.OK
+                                                                                        End Sub)
+                 ask()
+                 f.btnPinterestUnfollow.PerformClick()
+                 Assert.Empty(m_server.Logins)
+                 answer = "5"
+                 ask()
+                 f.btnPinterestUnfollow.PerformClick()
+                 Dim left As String() = Follows("heavy")
+                 Assert.Equal(2095, left.Length)
+                 Assert.Equal(New String() {"user0096", "user0097", "user0098", "user0099", "user0100"}, Enumerable.Range(1, 2100).Select(Function(i) "user" & i.ToString("0000")).Except(left).ToArray)
+                 Assert.Equal("(heavy@example.com) Done [5 users unfollowed]", f.status.Text)
+                 f.Close()
+             End Sub)
+    End Sub
+End Class
