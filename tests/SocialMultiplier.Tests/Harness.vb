@@ -125,11 +125,11 @@ Public Module Harness5
         Return Path.Combine(home, company, product, If(info Is Nothing, a.GetName.Version.ToString, info.InformationalVersion))
     End Function
 
-    ''' <summary>Starts build/SocialMultiplier.exe as stubs/start.sh does, pointed at server, with this process's data files copied to its own new data folder.</summary>
+    ''' <summary>Starts build/SocialMultiplier.exe as stubs/start.sh does, pointed at server, with this process's data files copied to its data folder where it has none yet.</summary>
     Public Function StartProgram(ByVal server As StandInWeb.Server, ByVal args As String, ByVal home As String) As Process
         Directory.CreateDirectory(ProgramDataPath(home))
         For Each f As String In Directory.GetFiles(Application.LocalUserAppDataPath, "*.dat")
-            File.Copy(f, Path.Combine(ProgramDataPath(home), Path.GetFileName(f)), True)
+            If Not File.Exists(Path.Combine(ProgramDataPath(home), Path.GetFileName(f))) Then File.Copy(f, Path.Combine(ProgramDataPath(home), Path.GetFileName(f)))
         Next
         Dim psi As New ProcessStartInfo("mono", """" & Path.Combine(Root, "build", "SocialMultiplier.exe") & """ " & args) With {.UseShellExecute = False}
         psi.EnvironmentVariables("XDG_DATA_HOME") = home

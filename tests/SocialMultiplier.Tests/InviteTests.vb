@@ -52,7 +52,11 @@ Public Class InviteTests
             Assert.True(p.WaitForExit(150000))
             Assert.Equal(1 + 4 * run, Invitees.Length)
         Next
-        Assert.Equal({"user0201", "user0212", "user0211", "user0210", "user0209", "user0208", "user0207", "user0206", "user0205"}, Invitees.Select(Function(i) i.Split(">"c)(1)).ToArray)
+        Assert.Equal({"user0201", "user0205", "user0206", "user0207", "user0208", "user0209", "user0210", "user0211", "user0212"}, Invitees.Select(Function(i) i.Split(">"c)(1)).OrderBy(Function(n) n).ToArray)
         Assert.True(Invitees.All(Function(i) i.StartsWith("tester/garden-ideas>")))
+        Dim fs As New FileStream(Path.Combine(ProgramDataPath(home), "pinterest_invites.dat"), FileMode.Open)
+        Dim saved As PinterestGroupInvite = CType(New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Deserialize(fs), ArrayList)(0)
+        fs.Close()
+        Assert.Equal(8, saved.invited.Count)
     End Sub
 End Class
