@@ -31,9 +31,17 @@ Namespace Global.Mono.WebKit
             If Not Uri.TryCreate(url, UriKind.Absolute, u) AndAlso Not Uri.TryCreate("http://" & url, UriKind.Absolute, u) Then u = New Uri("about:blank")
             url = u.AbsoluteUri
             Dim v = Interlocked.Increment(Ver)
-            Post(Sub() RaiseEvent LoadStarted(Me, New LoadStartedEventArgs(url, "")))
+            ' The rest of the load is posted only a while after LoadStarted ran, so one message pump
+            ' never sees both and a caller polling ReadyState sees it leave Complete.
+            Dim started As New ManualResetEvent(False)
+            Post(Sub()
+                     RaiseEvent LoadStarted(Me, New LoadStartedEventArgs(url, ""))
+                     started.Set()
+                 End Sub)
             ThreadPool.QueueUserWorkItem(
                 Sub(state)
+                    started.WaitOne(10000)
+                    Thread.Sleep(100)
                     Dim p As Page
                     Try
                         p = Page.Open(Me, url, method, body, html)

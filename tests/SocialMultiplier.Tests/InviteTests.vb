@@ -58,5 +58,6 @@ Public Class InviteTests
         Dim saved As PinterestGroupInvite = CType(New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Deserialize(fs), ArrayList)(0)
         fs.Close()
         Assert.Equal(8, saved.invited.Count)
+        Directory.Delete(home, True)
     End Sub
 End Class

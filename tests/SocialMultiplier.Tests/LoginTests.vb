@@ -17,6 +17,8 @@ Public Class LoginTests
                  f.btnPinterestLogin.PerformClick()
                  Assert.Equal("Logged into Pinterest as tester@example.com", f.status.Text)
                  Assert.NotEqual("", CType(g_pinterest_profiles(p.email), PinterestProfile).cookies)
+                 f.Close()
+                 f = StartMainForm()
                  AddProfile(f, "alice@example.com", "wrong", "alice")
                  f.btnPinterestLogin.PerformClick()
                  Assert.Equal("Failed to login to Pinterest!", f.status.Text)

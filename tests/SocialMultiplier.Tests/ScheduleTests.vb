@@ -93,5 +93,6 @@ Public Class ScheduleTests
         Dim saved As PinterestSchedule = CType(New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Deserialize(fs), ArrayList)(0)
         fs.Close()
         Assert.True(saved.lastrunat > Now.AddMinutes(-5))
+        Directory.Delete(home, True)
     End Sub
 End Class
