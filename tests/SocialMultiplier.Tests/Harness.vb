@@ -105,11 +105,8 @@ End Module
 Public Module Harness6
     ''' <summary>Adds the stand-in's tester account as the program keeps it and selects it.</summary>
     Public Function AddTester(ByVal f As MainForm) As String
-        Dim p As New PinterestProfile With {.email = "tester@example.com", .password = "secret", .username = "tester"}
-        g_pinterest_profiles(p.email) = p
-        f.cboPinterestProfile.Items.Add(p.email)
-        f.cboPinterestProfile.SelectedIndex = 0
-        Return p.email
+        AddProfile(f, "tester@example.com", "secret", "tester")
+        Return "tester@example.com"
     End Function
 
     ''' <summary>Lets the UI thread run (timers, page loads) until done() or the timeout.</summary>
@@ -120,14 +117,6 @@ Public Module Harness6
             Threading.Thread.Sleep(20)
         End While
         Return done()
-    End Function
-
-    ''' <summary>The program's data folder when it runs as its own process with XDG_DATA_HOME=dataHome.</summary>
-    Public Function ProgramDataPath(ByVal dataHome As String) As String
-        Dim a As Reflection.Assembly = GetType(MainForm).Assembly
-        Return Path.Combine(dataHome, CType(Attribute.GetCustomAttribute(a, GetType(Reflection.AssemblyCompanyAttribute)), Reflection.AssemblyCompanyAttribute).Company,
-                            CType(Attribute.GetCustomAttribute(a, GetType(Reflection.AssemblyProductAttribute)), Reflection.AssemblyProductAttribute).Product,
-                            CType(Attribute.GetCustomAttribute(a, GetType(Reflection.AssemblyInformationalVersionAttribute)), Reflection.AssemblyInformationalVersionAttribute).InformationalVersion)
     End Function
 
     ''' <summary>Copies build/ to a new temp folder, so a run there cannot overwrite the real build.</summary>
@@ -174,4 +163,39 @@ Public Module Harness6
         Next
         Return ids
     End Function
+End Module
+
+' Issue 5 helpers: profiles, message box text, and the program started as its own process.
+Public Module Harness5
+    ''' <summary>Adds a profile as the New Profile dialog leaves it, saved and selected.</summary>
+    Public Sub AddProfile(ByVal f As MainForm, ByVal email As String, ByVal password As String, ByVal username As String)
+        g_pinterest_profiles(email) = New PinterestProfile With {.email = email, .password = password, .username = username}
+        SavePinterestProfiles()
+        f.cboPinterestProfile.Items.Add(email)
+        f.cboPinterestProfile.SelectedItem = email
+    End Sub
+
+    ''' <summary>The message of one of Mono's message box forms.</summary>
+    Public Function MessageBoxText(ByVal box As Form) As String
+        Return CStr(box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+    End Function
+
+    ''' <summary>Where SocialMultiplier.exe, started with XDG_DATA_HOME = home, keeps its data (its Application.LocalUserAppDataPath).</summary>
+    Public Function ProgramDataPath(ByVal home As String) As String
+        Dim a As Reflection.Assembly = GetType(MainForm).Assembly
+        Dim company = CType(Attribute.GetCustomAttribute(a, GetType(Reflection.AssemblyCompanyAttribute)), Reflection.AssemblyCompanyAttribute).Company
+        Dim product = CType(Attribute.GetCustomAttribute(a, GetType(Reflection.AssemblyProductAttribute)), Reflection.AssemblyProductAttribute).Product
+        Dim info = CType(Attribute.GetCustomAttribute(a, GetType(Reflection.AssemblyInformationalVersionAttribute)), Reflection.AssemblyInformationalVersionAttribute)
+        Return Path.Combine(home, company, product, If(info Is Nothing, a.GetName.Version.ToString, info.InformationalVersion))
+    End Function
+
+    ''' <summary>Starts build/SocialMultiplier.exe pointed at the stand-ins, with this process's data files copied to its data folder where it has none yet.</summary>
+    Public Function StartProgramWithData(ByVal args As String, ByVal home As String) As Process
+        Directory.CreateDirectory(ProgramDataPath(home))
+        For Each f As String In Directory.GetFiles(Application.LocalUserAppDataPath, "*.dat")
+            If Not File.Exists(Path.Combine(ProgramDataPath(home), Path.GetFileName(f))) Then File.Copy(f, Path.Combine(ProgramDataPath(home), Path.GetFileName(f)))
+        Next
+        Return StartProgram(Path.Combine(Root, "build", "SocialMultiplier.exe"), args, home)
+    End Function
+
 End Module

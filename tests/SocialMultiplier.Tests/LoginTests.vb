@@ -18,6 +18,12 @@ Public Class LoginTests
                  Assert.Equal("Logged into Pinterest as tester@example.com", f.status.Text)
                  Assert.NotEqual("", CType(g_pinterest_profiles(p.email), PinterestProfile).cookies)
                  f.Close()
+                 f = StartMainForm()
+                 AddProfile(f, "alice@example.com", "wrong", "alice")
+                 f.btnPinterestLogin.PerformClick()
+                 Assert.Equal("Failed to login to Pinterest!", f.status.Text)
+                 Assert.Equal(New String() {"tester"}, m_server.Logins.ToArray)
+                 f.Close()
              End Sub)
     End Sub
 End Class
