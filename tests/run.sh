@@ -5,5 +5,13 @@ cd "$(dirname "$0")/.."
 dotnet build SocialMultiplier.sln -nologo -v q
 . stubs/env.sh
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
+log=$(mktemp)
+set +e
 xvfb-run -a mono "$packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe" \
-    tests/SocialMultiplier.Tests/bin/Debug/net48/SocialMultiplier.Tests.dll -noshadow -parallel none
+    tests/SocialMultiplier.Tests/bin/Debug/net48/SocialMultiplier.Tests.dll -noshadow -parallel none | tee "$log"
+rc=${PIPESTATUS[0]}
+sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\), Skipped: \([0-9]*\).*/\1 \2 \3 \4/p' "$log" |
+    while read -r total errors failed skipped; do
+        echo "tests: $((total - errors - failed - skipped)) passed, $((errors + failed)) failed, $skipped skipped"
+    done
+exit $rc
