@@ -31,6 +31,16 @@ Public Class ScheduleTests
                  Dim f As MainForm = StartMainForm()
                  AddProfile(f, "tester@example.com", "secret", "tester")
                  f.tabs.SelectedTab = f.tabSchedules
+                 Dim refused As Boolean = False
+                 WhenShown(Of PinterestScheduleForm)(Sub(d)
+                                                         d.txtKeywords.Text = " "
+                                                         d.btnOK.PerformClick()
+                                                         refused = d.Visible AndAlso d.DialogResult = DialogResult.None
+                                                         d.btnCancel.PerformClick()
+                                                     End Sub)
+                 f.btnPinterestScheduleNew.PerformClick()
+                 Assert.True(refused)
+                 Assert.Equal(0, g_pinterest_schedules.Count)
                  Edit("tester@example.com", "garden", False, 0)
                  f.btnPinterestScheduleNew.PerformClick()
                  Edit("tester@example.com", "recipes", False, 0)
