@@ -101,7 +101,7 @@ Public Class BulkPinModification
                                             ' description field to appear. On the 10th the pin is
                                             ' skipped after a 3 second pause, and no replacement
                                             ' is counted.
-                                            Do While browser.Document.GetElementById("pinFormDescription") Is Nothing
+                                            Do While browser.Document Is Nothing OrElse browser.Document.GetElementById("pinFormDescription") Is Nothing
                                                 Wait(1)
                                                 timeOutCounter += 1
                                                 If timeOutCounter = 10 Then
@@ -157,7 +157,7 @@ Public Class BulkPinModification
                                                     ' the description field is still present, treating
                                                     ' its disappearance as success. After 10 tries the
                                                     ' pin is skipped uncounted.
-                                                    Do While browser.Document.GetElementById("pinFormDescription") Is Nothing = False
+                                                    Do While browser.Document Is Nothing OrElse browser.Document.GetElementById("pinFormDescription") Is Nothing = False
                                                         savebutton.InvokeMember("click")
                                                         Wait(1) : timeOutCounter += 1
                                                         If timeOutCounter = 10 Then

@@ -48,7 +48,7 @@ Public Class AutoPinRunTests
              End Sub)
     End Sub
 
-    <Fact(Skip:="not yet verified; a run with it did not finish")>
+    <Fact>
     Public Sub PinTimerPinsTheImageAfterTheLastPinnedOneToTheNextBoard()
         OnUI(Sub()
                  Dim f As MainForm = StartMainForm()

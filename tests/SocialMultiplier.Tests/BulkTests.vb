@@ -7,7 +7,7 @@ Public Class BulkTests
         m_server.Stop()
     End Sub
 
-    <Fact(Skip:="not yet verified; a run with it did not finish")>
+    <Fact>
     Public Sub BulkBoardPinningPostsToEveryBoardAndKeepsTheBoardsPerAccount()
         OnUI(Sub()
                  Dim f As MainForm = StartMainForm()
@@ -35,7 +35,7 @@ Public Class BulkTests
              End Sub)
     End Sub
 
-    <Fact(Skip:="not yet verified")>
+    <Fact>
     Public Sub ReplacePinTextEditsTheAccountsPinsUntilStopped()
         OnUI(Sub()
                  Dim f As MainForm = StartMainForm()

@@ -7,7 +7,7 @@ Public Class SettingsTests
         m_server.Stop()
     End Sub
 
-    <Fact(Skip:="not yet verified; a run with it did not finish")>
+    <Fact>
     Public Sub SettingsAreKeptAcrossARestartAndDebugModeStopsTheScheduleTimers()
         OnUI(Sub()
                  Dim f As MainForm = StartMainForm()
@@ -32,7 +32,7 @@ Public Class SettingsTests
              End Sub)
     End Sub
 
-    <Fact(Skip:="not yet verified")>
+    <Fact>
     Public Sub CpuPastTheLimitHoldsTheScheduleTimers()
         OnUI(Sub()
                  Dim f As MainForm = StartMainForm()

@@ -32,7 +32,7 @@ Public Class UpdateTests
         Return Threading.SpinWait.SpinUntil(Function() ProcessesWith(exe & " /nologin ").Count > 0, seconds * 1000)
     End Function
 
-    <Fact(Skip:="not yet verified as a test (checked by hand)")>
+    <Fact>
     Public Sub AutoUpdateRunsSMUpdateWhichReplacesAndRestartsTheProgram()
         Dim exe As String = Path.Combine(m_dir, "SocialMultiplier.exe")
         File.AppendAllText(exe, "old build") ' still runs; the update gives back the file as built
@@ -50,7 +50,7 @@ Public Class UpdateTests
         Assert.Equal(File.ReadAllBytes(m_built), File.ReadAllBytes(exe))
     End Sub
 
-    <Fact(Skip:="not yet verified as a test (checked by hand)")>
+    <Fact>
     Public Sub SMUpdateDownloadsOverTheGivenFileAndStartsIt()
         Dim target As String = Path.Combine(m_dir, "out", "SocialMultiplier.exe")
         Directory.CreateDirectory(Path.GetDirectoryName(target))
