@@ -75,7 +75,7 @@ Namespace Global.Mono.WebKit
             Select Case e.LocalName
                 Case "a", "area"
                     Dim href = e.GetAttribute("href")
-                    If Not String.IsNullOrEmpty(href) AndAlso Not href.StartsWith("javascript:", StringComparison.OrdinalIgnoreCase) AndAlso Not href.StartsWith("#") Then Browser.Go(Absolute(href))
+                    If Not String.IsNullOrEmpty(href) AndAlso Not href.StartsWith("javascript:", StringComparison.OrdinalIgnoreCase) AndAlso Not href.StartsWith("#") Then Browser.StartLoad(Absolute(href), "GET", Nothing)
                 Case "button"
                     If type = "" OrElse type = "submit" Then Submit(FormOf(e), e)
                 Case "input"

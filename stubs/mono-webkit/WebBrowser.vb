@@ -26,12 +26,14 @@ Namespace Global.Mono.WebKit
         End Function
 
         ' Starts a load of url (GET, or POST with a url-encoded body), or of the given markup.
-        Friend Sub StartLoad(url As String, method As String, body As String, Optional html As String = Nothing, Optional histIndex As Integer = -1)
+        ' From WebBrowser.Navigate (started) the load has started when the call returns, as in IE: a posted LoadStarted
+        ' and the page's commit could both run in one DoEvents, and NavigateTo would never see ReadyState leave Complete.
+        Friend Sub StartLoad(url As String, method As String, body As String, Optional html As String = Nothing, Optional histIndex As Integer = -1, Optional started As Boolean = False)
             Dim u As Uri = Nothing
             If Not Uri.TryCreate(url, UriKind.Absolute, u) AndAlso Not Uri.TryCreate("http://" & url, UriKind.Absolute, u) Then u = New Uri("about:blank")
             url = u.AbsoluteUri
             Dim v = Interlocked.Increment(Ver)
-            Post(Sub() RaiseEvent LoadStarted(Me, New LoadStartedEventArgs(url, "")))
+            If started Then RaiseEvent LoadStarted(Me, New LoadStartedEventArgs(url, "")) Else Post(Sub() RaiseEvent LoadStarted(Me, New LoadStartedEventArgs(url, "")))
             ThreadPool.QueueUserWorkItem(
                 Sub(state)
                     Dim p As Page
@@ -117,7 +119,7 @@ Namespace Global.Mono.WebKit
 
         ' INavigation
         Public Sub Go(url As String) Implements INavigation.Go
-            StartLoad(url, "GET", Nothing)
+            StartLoad(url, "GET", Nothing, started:=True)
         End Sub
         Public Sub Go(url As String, flags As LoadFlags) Implements INavigation.Go
             Go(url)
