@@ -4,6 +4,7 @@ set -euo pipefail
 cd "$(dirname "$0")/.."
 dotnet build SocialMultiplier.sln -nologo -v q
 . stubs/env.sh
+export XDG_DATA_HOME=$(mktemp -d)   # the tests' own data folder, apart from any other run
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 log=$(mktemp)
 set +e
