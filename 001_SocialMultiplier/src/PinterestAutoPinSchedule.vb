@@ -223,7 +223,9 @@ Public Class PinterestAutoPinSchedule
                                         ' thumbnail, or -1 when the list is empty.
                                         If chkNoPreview.Checked Then
                                         Else
-                                            imgList.Images.Add("test", Image.FromStream(WebRequest.Create(elem.GetAttribute("src2")).GetResponse.GetResponseStream))
+                                            Using resp As WebResponse = WebRequest.Create(elem.GetAttribute("src2")).GetResponse
+                                                imgList.Images.Add("test", Image.FromStream(resp.GetResponseStream))
+                                            End Using
                                         End If
                                         Dim lvi As ListViewItem = lvwImages.Items.Add("")
                                         lvi.Text = titles(href)
@@ -461,7 +463,9 @@ Public Class PinterestAutoPinSchedule
                                 Try
                                     m_images.Add(params(0), True)
                                     If Not chkNoPreview.Checked Then
-                                        imgList.Images.Add("test", Image.FromStream(WebRequest.Create(params(0)).GetResponse.GetResponseStream))
+                                        Using resp As WebResponse = WebRequest.Create(params(0)).GetResponse
+                                            imgList.Images.Add("test", Image.FromStream(resp.GetResponseStream))
+                                        End Using
                                     End If
                                     Dim lvi As ListViewItem = lvwImages.Items.Add(params(2))
                                     lvi.SubItems.Add(params(0))
@@ -576,7 +580,9 @@ Public Class PinterestAutoPinSchedule
                         lvi.SubItems.Add(detailsdiv.GetElementsByTagName("a")(0).GetAttribute("href"))
                         If chkNoPreview.Checked Then
                         Else
-                            imgList.Images.Add("test", Image.FromStream(WebRequest.Create(lvi.SubItems(1).Text).GetResponse.GetResponseStream))
+                            Using resp As WebResponse = WebRequest.Create(lvi.SubItems(1).Text).GetResponse
+                                imgList.Images.Add("test", Image.FromStream(resp.GetResponseStream))
+                            End Using
                         End If
                         lvi.ImageIndex = imgList.Images.Count - 1
                         lvi = lvwImages.Items.Add(lvi)

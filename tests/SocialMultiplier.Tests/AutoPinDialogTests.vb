@@ -49,7 +49,7 @@ Public Class AutoPinDialogTests
              End Sub)
     End Sub
 
-    <Fact(Skip:="not yet verified in a full run")>
+    <Fact>
     Public Sub ImportImagesReadsTheCsvAndNeedsNoTargetUrlOrDescription()
         Dim csv As String = Path.Combine(Path.GetTempPath(), "autopin-import.csv")
         File.WriteAllLines(csv, {"""http://www.bing.com/th/bing01.png"",""http://blog.example/garden/"",""Beds, raised""",
@@ -73,7 +73,7 @@ Public Class AutoPinDialogTests
              End Sub)
     End Sub
 
-    <Fact(Skip:="not yet verified in a full run")>
+    <Fact>
     Public Sub LoadImagesFromScheduleAppendsAnotherSchedulesImages()
         OnUI(Sub()
                  Dim d As PinterestAutoPinSchedule = OpenDialog()
@@ -93,7 +93,7 @@ Public Class AutoPinDialogTests
              End Sub)
     End Sub
 
-    <Fact(Skip:="hangs in NavigateTo on the 4th page (stand-in browser, under study)")>
+    <Fact>
     Public Sub CrawlSiteFillsTheTargetUrlsAndSkipsTheListedTerms()
         OnUI(Sub()
                  Dim d As PinterestAutoPinSchedule = OpenDialog()
@@ -110,7 +110,7 @@ Public Class AutoPinDialogTests
              End Sub)
     End Sub
 
-    <Fact(Skip:="passes alone; thumbnail download times out after other tests")>
+    <Fact>
     Public Sub FindPopularPinterestImagesListsTheSearchedPins()
         OnUI(Sub()
                  Dim d As PinterestAutoPinSchedule = OpenDialog()
@@ -122,22 +122,39 @@ Public Class AutoPinDialogTests
                  End SyncLock
                  Assert.NotEmpty(expected)
                  Assert.Equal(expected, Titles(d))
+                 Assert.Equal(expected.Length, d.imgList.Images.Count)
                  Assert.Contains("/pin/", d.lvwImages.Items(0).SubItems(2).Text)
                  d.Close()
              End Sub)
     End Sub
 
-    <Fact(Skip:="not yet verified in a full run")>
-    Public Sub SaveRefusesAScheduleWithSomethingMissing()
+    <Fact>
+    Public Sub SaveRefusesAScheduleWithSomethingMissingAndSaysWhat()
         OnUI(Sub()
                  Dim d As PinterestAutoPinSchedule = OpenDialog()
-                 d.btnSave.PerformClick()
+                 Dim said As New List(Of String)
+                 Dim save As Action = Sub()
+                                          g_runquietly = False
+                                          WhenShown(Function(m) m.GetType.Name = "MessageBoxForm", Sub(m)
+                                                                                                     said.Add(MessageBoxText(m))
+                                                                                                     m.DialogResult = DialogResult.OK
+                                                                                                 End Sub)
+                                          d.btnSave.PerformClick()
+                                          g_runquietly = True
+                                      End Sub
+                 d.cboAccount.SelectedIndex = -1
+                 save()
                  Assert.NotEqual(DialogResult.OK, d.DialogResult)
+                 For Each what As String In {"account", "image", "board", "target URL", "description"}
+                     Assert.Contains(what, said(0))
+                 Next
+                 d.cboAccount.SelectedIndex = 0
                  d.lvwImages.Items.Add(New ListViewItem({"Beds", "http://www.bing.com/images/bing01.png", "http://blog.example/garden/"}))
                  d.txtBoard.Text = "Garden Ideas"
                  d.txtDescriptions.Text = "Nice"
-                 d.btnSave.PerformClick()
+                 save()
                  Assert.NotEqual(DialogResult.OK, d.DialogResult)
+                 Assert.Equal("* You must provide at least one target URL.", said(1).Trim)
                  d.chkOriginalURL.Checked = True
                  d.btnSave.PerformClick()
                  Assert.Equal(DialogResult.OK, d.DialogResult)
