@@ -62,6 +62,7 @@ Public Class AutoPinDialogTests
                                AllControls(x).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = csv
                                AllControls(x).OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
                            End Sub)
+                 d.openfile.InitialDirectory = Path.GetTempPath()
                  d.btnImportImages.PerformClick()
                  Assert.Equal({"Beds, raised", "Soup"}, Titles(d))
                  Assert.Equal("http://blog.example/garden/", d.lvwImages.Items(0).SubItems(2).Text)
