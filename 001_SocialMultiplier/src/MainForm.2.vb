@@ -257,19 +257,19 @@ Partial Public Class MainForm
                         ' The follow limit is set to 300 per board here and does not read
                         ' numPinterestMaxFollows.
                         schedule.follows = 300
-                        ' The browser, schedule, board, flag, result and the list row itself are
+                        ' The browser, schedule, board, result, flag and the list row itself are
                         ' handed to FollowBoardFollowers, so that routine can report back on the
                         ' same row that was selected.
-                        Me.FollowBoardFollowers(Me.wbWeb2, schedule, pinboard, flag, result, item)
+                        Me.FollowBoardFollowers(Me.wbWeb2, schedule, pinboard, result, flag, item)
+                        If flag Then Exit For
                     Else
                         Me.status.Text = "Failed to login to Pinterest!"
                     End If
                 Next
             Else
-                ' With no rows selected the caption has already changed to "Stop Following" and is
-                ' not changed back in this handler.
                 Me.status.Text = "Select a board first."
             End If
+            Me.btnPinterestFollow.Text = "Follow Board Followers"
         End If
 
     End Sub

@@ -510,10 +510,10 @@ startagain:
                             ss &= "Hours"
                         Case 1
                             ss &= "Days "
-                            If pinterest_schedule.intervalhour > 12 Then
-                                ss &= "@ " & (pinterest_schedule.intervalhour - 12) & " p.m."
+                            If pinterest_schedule.intervalhour >= 12 Then
+                                ss &= "@ " & If(pinterest_schedule.intervalhour = 12, 12, pinterest_schedule.intervalhour - 12) & " p.m."
                             Else
-                                ss &= "@ " & pinterest_schedule.intervalhour & " a.m."
+                                ss &= "@ " & If(pinterest_schedule.intervalhour = 0, 12, pinterest_schedule.intervalhour) & " a.m."
                             End If
 
                     End Select

@@ -329,6 +329,7 @@ Partial Public Class MainForm
         Else
             ShowError("You need to setup at least one Pinterest profile before adding a new schedule.", Nothing)
         End If
+        new_pinterest_sched_form.Dispose()
     End Sub
 
     Private Sub btnPinterestScheduleEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPinterestScheduleEdit.Click
@@ -352,6 +353,7 @@ Partial Public Class MainForm
                 LoadPinterestSchedules()
             End If
         End If
+        pinterest_sched_form.Dispose()
     End Sub
 
     Private Sub wbWeb2_ProgressChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserProgressChangedEventArgs) Handles wbWeb2.ProgressChanged
@@ -601,6 +603,10 @@ Partial Public Class MainForm
                     'Run the scheduled task in its own process rather than in this main program
                     proc = Process.Start(Application.ExecutablePath, "/runinvite " & i)
                     proc.PriorityClass = ProcessPriorityClass.BelowNormal
+                    'Take back the invited list that the run saves once it ends
+                    proc.SynchronizingObject = Me
+                    proc.EnableRaisingEvents = True
+                    AddHandler proc.Exited, Sub() LoadPinterestInvites()
                     Dim startdate As DateTime = Now
                     Wait(5)
                 End If

@@ -249,10 +249,10 @@ Partial Public Class MainForm
                 strDescription = strDescription & "Hours"
             Case 1
                 strDescription = strDescription & "Days "
-                If (invite.intervalhour > 12) Then
-                    strDescription = strDescription & "@ " & invite.intervalhour - 12 & " p.m."
+                If (invite.intervalhour >= 12) Then
+                    strDescription = strDescription & "@ " & If(invite.intervalhour = 12, 12, invite.intervalhour - 12) & " p.m."
                 Else
-                    strDescription = strDescription & "@ " & invite.intervalhour & " a.m."
+                    strDescription = strDescription & "@ " & If(invite.intervalhour = 0, 12, invite.intervalhour) & " a.m."
                 End If
         End Select
         lvi.SubItems.Add(strDescription)
@@ -282,10 +282,10 @@ Partial Public Class MainForm
                 strDescription = strDescription & "Hours"
             Case 1
                 strDescription = strDescription & "Days "
-                If (invite.intervalhour > 12) Then
-                    strDescription = strDescription & "@ " & invite.intervalhour - 12 & " p.m."
+                If (invite.intervalhour >= 12) Then
+                    strDescription = strDescription & "@ " & If(invite.intervalhour = 12, 12, invite.intervalhour - 12) & " p.m."
                 Else
-                    strDescription = strDescription & "@ " & invite.intervalhour & " a.m."
+                    strDescription = strDescription & "@ " & If(invite.intervalhour = 0, 12, invite.intervalhour) & " a.m."
                 End If
         End Select
         lvi.SubItems(3).Text = strDescription
@@ -367,7 +367,11 @@ Partial Public Class MainForm
                 g_status = status
                 RunPinterestGroupInvite(lvwPinterestInvites.SelectedIndices(0), objSchedule)
             Else
-                Process.Start(Application.ExecutablePath, "/runinvite " & lvwPinterestInvites.SelectedIndices(0))
+                Dim proc As Process = Process.Start(Application.ExecutablePath, "/runinvite " & lvwPinterestInvites.SelectedIndices(0))
+                'Take back the invited list that the run saves once it ends
+                proc.SynchronizingObject = Me
+                proc.EnableRaisingEvents = True
+                AddHandler proc.Exited, Sub() LoadPinterestInvites()
             End If
         End If
     End Sub
@@ -389,9 +393,13 @@ Partial Public Class MainForm
         Dim i As Int32 = 0
         Dim app As Process = Process.GetCurrentProcess()
         For Each p As Process In Process.GetProcesses()
-            If (p.ProcessName = app.ProcessName) Then
-                i = i + 1
-            End If
+            Try
+                If (p.ProcessName = app.ProcessName) Then
+                    i = i + 1
+                End If
+            Catch ex As InvalidOperationException
+                'The process ended after the list was taken
+            End Try
         Next
         If (i > 1) Then
             g_status = status

@@ -217,7 +217,7 @@ Partial Public Class MainForm
         pin.board = boards(count Mod boards.Length).Trim
         pin.title = lvi.Text
         pin.imageurl = lvi.SubItems(1).Text
-        If autopin.originalurls Then
+        If autopin.originalurls OrElse autopin.urls.Length = 0 Then
             pin.targeturl = lvi.SubItems(2).Text
         Else
             pin.targeturl = autopin.urls(count Mod autopin.urls.Length)
@@ -231,7 +231,7 @@ Partial Public Class MainForm
                 If paragraphs.Count > p Then desc = paragraphs(p).InnerText.Trim
             End If
             desc &= " " & autopin.readmoretext
-        ElseIf count Mod autopin.descfrequency = 0 Then
+        ElseIf autopin.descriptions.Length > 0 AndAlso count Mod autopin.descfrequency = 0 Then
             desc = autopin.descriptions((count \ autopin.descfrequency) Mod autopin.descriptions.Length)
         End If
         If Not autopin.notitle Then desc = pin.title & " " & desc

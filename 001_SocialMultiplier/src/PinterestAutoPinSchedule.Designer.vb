@@ -270,11 +270,11 @@ Partial Class PinterestAutoPinSchedule
         Me.numFrequency.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.numFrequency.Location = New System.Drawing.Point(139, 713)
         Me.numFrequency.Maximum = New Decimal(New Integer() {1440, 0, 0, 0})
+        Me.numFrequency.Value = New Decimal(New Integer() {3, 0, 0, 0})
         Me.numFrequency.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
         Me.numFrequency.Name = "numFrequency"
         Me.numFrequency.Size = New System.Drawing.Size(120, 22)
         Me.numFrequency.TabIndex = 9
-        Me.numFrequency.Value = New Decimal(New Integer() {3, 0, 0, 0})
         '
         'Label9
         '

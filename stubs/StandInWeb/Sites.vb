@@ -34,8 +34,22 @@ Partial Public Class Server
     Private Function PinHtml(p As Pin, editable As Boolean) As String
         Return "<div class=""pinWrapper""><a href=""/pin/" & p.Id & "/""><img src=""" & H(p.Image) & """ alt=""" & H(p.Title) & """></a>" &
             "<p class=""pinDescription"">" & H(p.Description) & "</p>" &
-            If(editable, "<form method=""get"" action=""/pin/" & p.Id & "/edit/""><button class=""editPin"">Edit</button></form>", "") & "</div>" & vbLf
+            If(editable, "<button class=""editPin"" type=""button"" data-pin=""" & p.Id & """ data-description=""" & H(p.Description) & """ data-link=""" & H(p.Link) & """>Edit</button>", "") & "</div>" & vbLf
     End Function
+
+    ' On the owner's pins page, Edit shows the pin's form inside the page; Save posts it to the hidden
+    ' frame (no new page) and takes the form away.
+    Private Const EditScript As String = "<script>document.addEventListener('click', function (e) {" &
+        "var b = e.target, d = document.getElementById('pinEditor');" &
+        "if (b.className == 'savePinButton') { d.parentNode.removeChild(d); return; }" &
+        "if (b.className != 'editPin') return;" &
+        "if (d) d.parentNode.removeChild(d);" &
+        "d = document.createElement('div'); d.id = 'pinEditor';" &
+        "d.innerHTML = '<h1>Edit this Pin</h1><form method=""post"" target=""actions""><input id=""pinFormDescription"" name=""description""><input id=""pinFormLink"" name=""link""><button class=""savePinButton"">Save</button></form>';" &
+        "d.getElementsByTagName('form')[0].setAttribute('action', '/pin/' + b.getAttribute('data-pin') + '/edit/');" &
+        "d.getElementsByTagName('input')[0].setAttribute('value', b.getAttribute('data-description'));" &
+        "d.getElementsByTagName('input')[1].setAttribute('value', b.getAttribute('data-link'));" &
+        "document.body.appendChild(d); });</script>"
 
     Private Function Pinterest(req As Request) As Response
         Dim u = SessionUser(req), path = req.Path, post = req.Method = "POST"
@@ -138,8 +152,8 @@ Partial Public Class Server
                 Meta(owner.Name))
         End If
         If seg.Length = 2 AndAlso sub1 = "pins" Then
-            Return Html(owner.FullName & " pins | Pinterest", "<h1>Pins by " & H(owner.FullName) & "</h1>" & vbLf &
-                String.Concat(Pins.Where(Function(p) p.Owner = owner.Name).Reverse().Select(Function(p) PinHtml(p, own))))
+            Return Html(owner.FullName & " pins | Pinterest", "<h1>Pins by " & H(owner.FullName) & "</h1>" & vbLf & "<div class=""pinGrid"">" & vbLf &
+                String.Concat(Pins.Where(Function(p) p.Owner = owner.Name).Reverse().Select(Function(p) PinHtml(p, own))) & "</div>" & If(own, Frame & EditScript, ""))
         End If
         If seg.Length = 2 AndAlso (sub1 = "followers" OrElse sub1 = "following") Then
             If u Is Nothing Then Return NeedLogin()

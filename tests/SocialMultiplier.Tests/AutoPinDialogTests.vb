@@ -14,7 +14,6 @@ Public Class AutoPinDialogTests
     ''' <summary>Opens a new auto-pin dialog beside a started main window with the tester account.</summary>
     Private Shared Function OpenDialog() As PinterestAutoPinSchedule
         AddTester(StartMainForm())
-        AnswerMessageBox(DialogResult.OK) ' Mono's NumericUpDown raises the 1..2 minutes warning while the form is built
         Dim d As New PinterestAutoPinSchedule
         d.Show()
         Return d
@@ -38,7 +37,6 @@ Public Class AutoPinDialogTests
                                                             d.txtDescriptions.Text = "[IMAGE_TITLE] ideas"
                                                             d.btnSave.PerformClick()
                                                         End Sub)
-                 AnswerMessageBox(DialogResult.OK)
                  f.tabs.SelectedTab = f.tabSchedules
                  f.btnPinterestAutoNew.PerformClick()
                  Assert.Equal({"Garden vegetable recipes", "Tall sunflowers in the garden", "Tomato soup recipe"}, found)
@@ -50,26 +48,61 @@ Public Class AutoPinDialogTests
     End Sub
 
     <Fact>
-    Public Sub ImportImagesReadsTheCsvAndNeedsNoTargetUrlOrDescription()
+    Public Sub ImportedImagesNeedNoTargetUrlOrDescriptionAndPinToTheirOwnPages()
         Dim csv As String = Path.Combine(Path.GetTempPath(), "autopin-import.csv")
         File.WriteAllLines(csv, {"""http://www.bing.com/th/bing01.png"",""http://blog.example/garden/"",""Beds, raised""",
                                  "http://www.bing.com/th/bing05.png,http://blog.example/recipes/,Soup"})
         OnUI(Sub()
-                 Dim d As PinterestAutoPinSchedule = OpenDialog()
-                 ' Mono's open-file window: type the name into its "File name" box and press Open.
-                 WhenShown(Function(x) AllControls(x).OfType(Of Button).Any(Function(b) b.Text = "Open"),
-                           Sub(x)
-                               AllControls(x).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = csv
-                               AllControls(x).OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
-                           End Sub)
-                 d.openfile.InitialDirectory = Path.GetTempPath()
-                 d.btnImportImages.PerformClick()
-                 Assert.Equal({"Beds, raised", "Soup"}, Titles(d))
-                 Assert.Equal("http://blog.example/garden/", d.lvwImages.Items(0).SubItems(2).Text)
-                 Assert.Equal(2, d.imgList.Images.Count)
-                 d.txtBoard.Text = "Garden Ideas"
-                 d.btnSave.PerformClick()
-                 Assert.Equal(DialogResult.OK, d.DialogResult)
+                 Dim f As MainForm = StartMainForm()
+                 AddTester(f)
+                 Dim found As String() = Nothing, thumbs As Integer
+                 WhenShown(Of PinterestAutoPinSchedule)(Sub(d)
+                                                            ' Mono's open-file window: type the name into its "File name" box and press Open.
+                                                            WhenShown(Function(x) AllControls(x).OfType(Of Button).Any(Function(b) b.Text = "Open"),
+                                                                      Sub(x)
+                                                                          AllControls(x).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = csv
+                                                                          AllControls(x).OfType(Of Button).First(Function(b) b.Text = "Open").PerformClick()
+                                                                      End Sub)
+                                                            d.openfile.InitialDirectory = Path.GetTempPath()
+                                                            d.btnImportImages.PerformClick()
+                                                            found = Titles(d)
+                                                            thumbs = d.imgList.Images.Count
+                                                            d.txtBoard.Text = "Garden Ideas"
+                                                            d.btnSave.PerformClick()
+                                                        End Sub)
+                 f.tabs.SelectedTab = f.tabSchedules
+                 f.btnPinterestAutoNew.PerformClick()
+                 Assert.Equal({"Beds, raised", "Soup"}, found)
+                 Assert.Equal(2, thumbs)
+                 Dim before As Integer
+                 SyncLock m_server
+                     before = m_server.Pins.Count
+                 End SyncLock
+                 f.lvwPinterestAutoPins.Items(0).Selected = True
+                 f.btnPinterestAutoRun.PerformClick()
+                 SyncLock m_server
+                     Dim pin As StandInWeb.Pin = Assert.Single(m_server.Pins.Skip(before))
+                     Assert.Equal({"garden-ideas", "http://blog.example/garden/", "Beds, raised"}, {pin.Board, pin.Link, pin.Description})
+                 End SyncLock
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheDialogOpensWithoutTheRateWarningAndWarnsBelowThreeMinutes()
+        OnUI(Sub()
+                 AddTester(StartMainForm())
+                 Dim warned As Integer = 0
+                 WhenShown(Function(m) m.GetType.Name = "MessageBoxForm", Sub(m)
+                                                                            warned += 1
+                                                                            m.DialogResult = DialogResult.OK
+                                                                        End Sub)
+                 Dim d As New PinterestAutoPinSchedule
+                 d.Show()
+                 Assert.Equal(0, warned)
+                 Assert.Equal(3D, d.numFrequency.Value)
+                 d.numFrequency.Value = 2
+                 Assert.Equal(1, warned)
                  d.Close()
              End Sub)
     End Sub

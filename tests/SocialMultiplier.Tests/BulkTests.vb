@@ -47,22 +47,25 @@ Public Class BulkTests
                  f.btnPinterestBulkModifyPins.PerformClick()
                  Dim b As BulkPinModification = Application.OpenForms.OfType(Of BulkPinModification).Last
                  b.txtFind.Text = "TOMATO"
-                 b.txtReplace.Text = "{Roma|Cherry} plum"
+                 b.txtReplace.Text = "{Roma|Cherry} tomato"
                  b.cboReplaceIn.SelectedIndex = 0
-                 ' Stop, as a user would, once the tester's pins that mention tomato were saved.
-                 Dim stopper As New Timer With {.Interval = 500}
+                 ' Stop, as a user would, a few passes after the tester's pins that mention tomato were saved.
+                 Dim stopper As New Timer With {.Interval = 500}, saved As Date = Now.AddSeconds(80)
                  AddHandler stopper.Tick, Sub()
                                               SyncLock m_server
-                                                  If mine.All(Function(p) p.Edits > 0) Then stopper.Stop() : b.btnReplace.PerformClick()
+                                                  If saved > Now.AddSeconds(10) AndAlso mine.All(Function(p) p.Edits > 0) Then saved = Now
                                               End SyncLock
+                                              If Now > saved.AddSeconds(10) Then stopper.Stop() : b.btnReplace.PerformClick()
                                           End Sub
                  stopper.Start()
                  b.btnReplace.PerformClick()
                  stopper.Stop()
                  Assert.Equal("Replace Pin Text", b.btnReplace.Text)
+                 Assert.Equal("Aborted (2 replacements made)", b.status.Text)
                  SyncLock m_server
                      Assert.Equal(2, mine.Length)
-                     Assert.All(mine, Sub(p) Assert.Matches("^(Easy )?(Roma|Cherry) plum ", p.Description))
+                     Assert.All(mine, Sub(p) Assert.Equal(1, p.Edits))
+                     Assert.All(mine, Sub(p) Assert.Matches("^(Easy )?(Roma|Cherry) tomato ", p.Description))
                      Assert.All(m_server.Pins, Sub(p) Assert.StartsWith("http://blog.example/", p.Link))
                  End SyncLock
                  b.Close()

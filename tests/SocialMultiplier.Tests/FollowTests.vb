@@ -30,6 +30,32 @@ Public Class FollowTests
     End Sub
 
     <Fact>
+    Public Sub StopEndsTheWholeRunAndTheButtonStartsTheNextRunAtOnce()
+        OnUI(Sub()
+                 Dim f As MainForm = StartMainForm()
+                 AddProfile(f, "tester@example.com", "secret", "tester")
+                 f.btnPinterestFollow.PerformClick()
+                 Assert.Equal({"Select a board first.", "Follow Board Followers"}, {f.status.Text, f.btnPinterestFollow.Text})
+                 f.txtPinterestKeywords.Text = "garden"
+                 f.btnPinterestFind.PerformClick()
+                 For Each row As ListViewItem In f.lvwPinterestBoards.Items
+                     row.Selected = {"alice", "bob"}.Contains(CType(row.Tag, PinterestBoard).boarduser)
+                 Next
+                 ' Stop, as a user would, once the first board's first follower was followed.
+                 Dim stopper As New Timer With {.Interval = 100}
+                 AddHandler stopper.Tick, Sub()
+                                              If Follows("tester").Length > 5 Then stopper.Stop() : f.btnPinterestFollow.PerformClick()
+                                          End Sub
+                 stopper.Start()
+                 f.btnPinterestFollow.PerformClick()
+                 Assert.Contains("Canceled", f.status.Text)
+                 Assert.Equal("Follow Board Followers", f.btnPinterestFollow.Text)
+                 Assert.Empty({"user0107", "user0108", "user0109", "user0110", "carol"}.Intersect(Follows("tester")))
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub UnfollowRemovesNonFollowersPastTheNewest2000UpToTheNumberAskedAndRefusesMoreThan500()
         OnUI(Sub()
                  Dim f As MainForm = StartMainForm()

@@ -11,6 +11,8 @@ Public Class InviteTests
                                                        d.cboAccount.SelectedItem = "tester@example.com"
                                                        d.txtBoard.Text = board
                                                        d.numInvites.Value = invites
+                                                       d.cboInterval.SelectedIndex = 1
+                                                       d.cboHour.SelectedIndex = 0
                                                        d.btnOK.PerformClick()
                                                    End Sub)
     End Sub
@@ -36,6 +38,7 @@ Public Class InviteTests
                  Edit("https://www.pinterest.com/tester/garden-ideas/", 4)
                  f.btnPinterestInvitesEdit.PerformClick()
                  Assert.Equal("4", f.lvwPinterestInvites.Items(1).SubItems(2).Text)
+                 Assert.All(f.lvwPinterestInvites.Items.Cast(Of ListViewItem), Sub(i) Assert.EndsWith("Days @ 12 a.m.", i.SubItems(3).Text))
                  f.btnPinterestInvitesPause.PerformClick()
                  f.lvwPinterestInvites.Items(1).Selected = False
                  f.lvwPinterestInvites.Items(1).Selected = True
@@ -58,6 +61,33 @@ Public Class InviteTests
         Dim saved As PinterestGroupInvite = CType(New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Deserialize(fs), ArrayList)(0)
         fs.Close()
         Assert.Equal(8, saved.invited.Count)
+        Directory.Delete(home, True)
+    End Sub
+
+    <Fact>
+    Public Sub TheMainWindowKeepsTheInvitedListOfARunItStarted()
+        Dim home As String = Path.Combine(Path.GetTempPath, "sm-" & Guid.NewGuid.ToString("N"))
+        OnUI(Sub()
+                 Dim f As MainForm = StartMainForm()
+                 AddProfile(f, "tester@example.com", "secret", "tester")
+                 ' The first invite is due at the invite timer's first tick, the second at its next tick.
+                 g_pinterest_invites.Add(New PinterestGroupInvite With {.account = "tester@example.com", .board = "https://www.pinterest.com/tester/garden-ideas/", .intervalvalue = 1, .maxinvites = 4, .invited = New Hashtable, .enabled = True})
+                 g_pinterest_invites.Add(New PinterestGroupInvite With {.account = "tester@example.com", .board = "https://www.pinterest.com/tester/recipes-to-try/", .intervalvalue = 1, .maxinvites = 1, .invited = New Hashtable, .enabled = True, .lastrunat = Now.AddHours(-1).AddSeconds(100)})
+                 f.SavePinterestInvites()
+                 f.Close()
+             End Sub)
+        Dim program As Process = StartProgramWithData("", home)
+        Try
+            Assert.True(Threading.SpinWait.SpinUntil(Function() ProcessesWith("/runinvite 1").Count > 0, 200000))
+            Assert.True(Threading.SpinWait.SpinUntil(Function() ProcessesWith("/runinvite 1").Count = 0, 150000))
+        Finally
+            program.Kill()
+        End Try
+        Assert.Equal(6, Invitees.Length)
+        Dim fs As New FileStream(Path.Combine(ProgramDataPath(home), "pinterest_invites.dat"), FileMode.Open)
+        Dim saved As ArrayList = New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Deserialize(fs)
+        fs.Close()
+        Assert.Equal({4, 1}, saved.Cast(Of PinterestGroupInvite).Select(Function(i) i.invited.Count).ToArray)
         Directory.Delete(home, True)
     End Sub
 End Class

@@ -18,7 +18,7 @@ Public Class ScheduleTests
                                                 d.txtKeywords.Text = keywords
                                                 d.numFollows.Value = 1
                                                 d.cboInterval.SelectedIndex = If(days, 1, 0)
-                                                If days Then d.cboHour.SelectedIndex = 15
+                                                If days Then d.cboHour.SelectedIndex = 12
                                                 d.chkUnfollow.Checked = unfollows > 0
                                                 If unfollows > 0 Then d.numUnfollows.Value = unfollows
                                                 d.btnOK.PerformClick()
@@ -31,8 +31,9 @@ Public Class ScheduleTests
                  Dim f As MainForm = StartMainForm()
                  AddProfile(f, "tester@example.com", "secret", "tester")
                  f.tabs.SelectedTab = f.tabSchedules
-                 Dim refused As Boolean = False
+                 Dim refused As Boolean = False, dialog As Form = Nothing
                  WhenShown(Of PinterestScheduleForm)(Sub(d)
+                                                         dialog = d
                                                          d.txtKeywords.Text = " "
                                                          d.btnOK.PerformClick()
                                                          refused = d.Visible AndAlso d.DialogResult = DialogResult.None
@@ -40,6 +41,7 @@ Public Class ScheduleTests
                                                      End Sub)
                  f.btnPinterestScheduleNew.PerformClick()
                  Assert.True(refused)
+                 Assert.True(dialog.IsDisposed) ' under Mono a dialog left to the finalizer after an error ends the program
                  Assert.Equal(0, g_pinterest_schedules.Count)
                  Edit("tester@example.com", "garden", False, 0)
                  f.btnPinterestScheduleNew.PerformClick()
@@ -48,7 +50,7 @@ Public Class ScheduleTests
                  f.lvwPinterestSchedule.Items(0).Selected = True
                  Edit("tester@example.com", "vegan", True, 0)
                  f.btnPinterestScheduleEdit.PerformClick()
-                 Assert.Equal("vegan|1|Every 1 Days @ 3 p.m.|-", String.Join("|", f.lvwPinterestSchedule.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Skip(1).Select(Function(s) s.Text)))
+                 Assert.Equal("vegan|1|Every 1 Days @ 12 p.m.|-", String.Join("|", f.lvwPinterestSchedule.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Skip(1).Select(Function(s) s.Text)))
                  f.lvwPinterestSchedule.Items(1).Selected = True
                  f.btnPinterestSchedulePause.PerformClick()
                  f.lvwPinterestSchedule.Items(1).Selected = False

@@ -51,13 +51,22 @@ Public Class UpdateTests
     End Sub
 
     <Fact>
-    Public Sub SMUpdateDownloadsOverTheGivenFileAndStartsIt()
-        Dim target As String = Path.Combine(m_dir, "out", "SocialMultiplier.exe")
-        Directory.CreateDirectory(Path.GetDirectoryName(target))
+    Public Sub SMUpdateStartedAsTheReadmeSaysDownloadsOverTheGivenFileAndStartsIt()
+        Dim target As String = Path.Combine(m_dir, "SocialMultiplier.exe")
         File.WriteAllText(target, "old")
-        StartProgram(Path.Combine(m_dir, "SMUpdate.exe"), """" & target & """", Path.Combine(m_dir, "data"))
+        Dim psi As New ProcessStartInfo("bash", """" & Path.Combine(Root, "stubs", "start.sh") & """ SMUpdate """ & target & """") With {.UseShellExecute = False}
+        psi.EnvironmentVariables("XDG_DATA_HOME") = Path.Combine(m_dir, "data")
+        psi.EnvironmentVariables("STANDIN_PORT") = m_server.Port.ToString
+        Dim start As Process = Process.Start(psi)
         Assert.True(Restarted(target, 60))
         Assert.True(Visited("http://updates.example/tool_location.php?tool=smu"))
         Assert.Equal(File.ReadAllBytes(m_built), File.ReadAllBytes(target))
+        ' The start script (and so xvfb-run's display) stays until the restarted program has ended too.
+        Assert.True(Threading.SpinWait.SpinUntil(Function() ProcessesWith("SMUpdate.exe " & target).Count = 0, 30000))
+        Assert.False(start.WaitForExit(3000))
+        For Each id As Integer In ProcessesWith(target & " /nologin ")
+            Process.GetProcessById(id).Kill()
+        Next
+        Assert.True(start.WaitForExit(10000))
     End Sub
 End Class
