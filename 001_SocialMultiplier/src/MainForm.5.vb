@@ -123,6 +123,16 @@ Partial Public Class MainForm
     End Sub
 
     ''' <summary>
+    ''' Takes back the invites, with the invited list that a "/runinvite" run saves, on this form's
+    ''' thread once that run ends, so that no later save writes an older list over it.
+    ''' </summary>
+    Private Sub ReloadInvitesWhenEnded(ByVal proc As Process)
+        proc.SynchronizingObject = Me
+        proc.EnableRaisingEvents = True
+        AddHandler proc.Exited, Sub() LoadPinterestInvites()
+    End Sub
+
+    ''' <summary>
     ''' FileMode.Create truncates any existing file, so the whole g_pinterest_invites list is
     ''' rewritten each time. The timer calls this after every timestamp change.
     ''' </summary>
@@ -603,10 +613,7 @@ Partial Public Class MainForm
                     'Run the scheduled task in its own process rather than in this main program
                     proc = Process.Start(Application.ExecutablePath, "/runinvite " & i)
                     proc.PriorityClass = ProcessPriorityClass.BelowNormal
-                    'Take back the invited list that the run saves once it ends
-                    proc.SynchronizingObject = Me
-                    proc.EnableRaisingEvents = True
-                    AddHandler proc.Exited, Sub() LoadPinterestInvites()
+                    ReloadInvitesWhenEnded(proc)
                     Dim startdate As DateTime = Now
                     Wait(5)
                 End If

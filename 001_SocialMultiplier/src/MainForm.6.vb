@@ -367,11 +367,7 @@ Partial Public Class MainForm
                 g_status = status
                 RunPinterestGroupInvite(lvwPinterestInvites.SelectedIndices(0), objSchedule)
             Else
-                Dim proc As Process = Process.Start(Application.ExecutablePath, "/runinvite " & lvwPinterestInvites.SelectedIndices(0))
-                'Take back the invited list that the run saves once it ends
-                proc.SynchronizingObject = Me
-                proc.EnableRaisingEvents = True
-                AddHandler proc.Exited, Sub() LoadPinterestInvites()
+                ReloadInvitesWhenEnded(Process.Start(Application.ExecutablePath, "/runinvite " & lvwPinterestInvites.SelectedIndices(0)))
             End If
         End If
     End Sub

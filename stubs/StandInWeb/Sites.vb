@@ -130,16 +130,12 @@ Partial Public Class Server
             End If
             If u Is Nothing Then Return NeedLogin()
             If Not String.Equals(u.Name, p.Owner, StringComparison.OrdinalIgnoreCase) Then Return Response.Text("Not your pin", , 403)
-            If post Then
-                If req.Form("description") IsNot Nothing Then p.Description = req.Form("description")
-                If req.Form("link") IsNot Nothing Then p.Link = req.Form("link")
-                p.Edits += 1
-                Return Response.Redirect("/" & p.Owner & "/pins/")
-            End If
-            Return Html("Edit Pin | Pinterest", "<div><h1>Edit this Pin</h1><form method=""post"" action=""/pin/" & p.Id & "/edit/"">" &
-                "<input id=""pinFormDescription"" name=""description"" value=""" & H(p.Description) & """>" &
-                "<input id=""pinFormLink"" name=""link"" value=""" & H(p.Link) & """>" &
-                "<button class=""savePinButton"" type=""submit"">Save</button></form></div>")
+            ' The edit form lives in the pins page (EditScript); this only stores what it posts.
+            If Not post Then Return NotFound("Pins are edited on their owner's pins page")
+            If req.Form("description") IsNot Nothing Then p.Description = req.Form("description")
+            If req.Form("link") IsNot Nothing Then p.Link = req.Form("link")
+            p.Edits += 1
+            Return Html("Pinterest", "<p>Pin saved</p>")
         End If
 
         If seg.Length = 0 OrElse FindUser(seg(0)) Is Nothing Then Return NotFound("Page not found")

@@ -49,13 +49,14 @@ Public Class BulkTests
                  b.txtFind.Text = "TOMATO"
                  b.txtReplace.Text = "{Roma|Cherry} tomato"
                  b.cboReplaceIn.SelectedIndex = 0
-                 ' Stop, as a user would, a few passes after the tester's pins that mention tomato were saved.
-                 Dim stopper As New Timer With {.Interval = 500}, saved As Date = Now.AddSeconds(80)
+                 ' Stop, as a user would, ten seconds (a few passes) after the tester's pins that mention tomato
+                 ' were saved, or after 90 seconds.
+                 Dim stopper As New Timer With {.Interval = 500}, stopAt As Date = Now.AddSeconds(90), saved As Boolean = False
                  AddHandler stopper.Tick, Sub()
                                               SyncLock m_server
-                                                  If saved > Now.AddSeconds(10) AndAlso mine.All(Function(p) p.Edits > 0) Then saved = Now
+                                                  If Not saved AndAlso mine.All(Function(p) p.Edits > 0) Then saved = True : stopAt = Now.AddSeconds(10)
                                               End SyncLock
-                                              If Now > saved.AddSeconds(10) Then stopper.Stop() : b.btnReplace.PerformClick()
+                                              If Now > stopAt Then stopper.Stop() : b.btnReplace.PerformClick()
                                           End Sub
                  stopper.Start()
                  b.btnReplace.PerformClick()
