@@ -40,8 +40,10 @@ Public Class BulkPinModification
             btnReplace.Text = "Stop Replacing"
         ElseIf btnReplace.Text = "Stop Replacing" Then
             btnReplace.Text = "Stopping..."
+            browser.Dispose()
             Exit Sub
         Else
+            browser.Dispose()
             Exit Sub
         End If
 
@@ -61,7 +63,7 @@ Public Class BulkPinModification
                 InjectCleanupScripts(browser)
 
                 ' Each pass handles the pin wrappers currently in the page and then scrolls. The
-                ' stop check inside the div loop is the exit from this loop.
+                ' stop check inside the div loop, or a pass that finds no pin, ends this loop.
                 While True
 
                     b_lastCount = browser.Document.Body.InnerHtml.Length
@@ -72,6 +74,7 @@ Public Class BulkPinModification
                         If btnReplace.Text = "Stopping..." Then
                             btnReplace.Text = "Replace Pin Text"
                             status.Text = "Aborted (" & b_pin_replacment_count.ToString & " replacements made)"
+                            browser.Dispose()
                             Exit Sub
                         End If
 
@@ -90,8 +93,8 @@ Public Class BulkPinModification
                                 ' A pin is opened for editing only when the HTML of a
                                 ' "pinDescription" paragraph contains the find text (in any case unless
                                 ' Case Sensitive is ticked), whichever
-                                ' Replace In choice is selected.
-                                If p.GetAttribute("className") Is Nothing = False AndAlso p.GetAttribute("className") = "pinDescription" AndAlso InStr(p.InnerHtml, txtFind.Text, If(chkCaseSensitive.Checked, CompareMethod.Binary, CompareMethod.Text)) > 0 Then
+                                ' Replace In choice is selected; an empty find text matches no pin.
+                                If p.GetAttribute("className") Is Nothing = False AndAlso p.GetAttribute("className") = "pinDescription" AndAlso txtFind.Text <> "" AndAlso InStr(p.InnerHtml, txtFind.Text, If(chkCaseSensitive.Checked, CompareMethod.Binary, CompareMethod.Text)) > 0 Then
                                     For Each button As HtmlElement In div.GetElementsByTagName("button")
                                         If button.GetAttribute("className") Is Nothing = False AndAlso button.GetAttribute("className").IndexOf("editPin") > -1 Then
                                             button.InvokeMember("click")
@@ -204,6 +207,10 @@ NextPin2:
 
                     Next
 
+                    ' Handled pins are removed from the page, so a pass without any means that
+                    ' scrolling loaded no more.
+                    If b_currentPinCount = 0 Then Exit While
+
                     'scroll down
                     browser.Document.Window.ScrollTo(0, browser.Document.Body.ScrollRectangle.Height)
                     ' Gives the page three seconds after the scroll to load further pins before
@@ -215,14 +222,18 @@ NextPin2:
 
                 End While
 
+                status.Text = "Done. " & b_pin_replacment_count.ToString & " replacements made."
+            Else
+                status.Text = "Failed to load pins!"
             End If
 
+        Else
+            status.Text = "Failed to login to Pinterest!"
         End If
 
-        ' Reached when login or navigation fails, reporting the replacements made so far and
-        ' resetting the button.
-        status.Text = "Done. " & b_pin_replacment_count.ToString & " replacements made."
+        ' Reached when the pins run out or login or navigation fails, resetting the button.
         btnReplace.Text = "Replace Pin Text"
+        browser.Dispose()
     End Sub
 
 End Class

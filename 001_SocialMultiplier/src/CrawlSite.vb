@@ -94,6 +94,7 @@ Public Class CrawlSite
             x += 1
         End While
 
+        wb.Dispose()
         btnCrawl.Text = "Crawl Site For URLs"
     End Sub
 

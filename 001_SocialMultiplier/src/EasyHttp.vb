@@ -73,7 +73,9 @@ Public Class EasyHttp
             Return strContent
         Catch wex As WebException
             ' A WebException that carries a response becomes a plain Exception whose message is
-            ' the server's error body, so callers see that page text rather than the status.
+            ' the server's error body, so callers see that page text rather than the status; one
+            ' without a response (a timeout, an unreachable host) reaches the caller as it is.
+            If wex.Response Is Nothing Then Throw
             Respstream = New StreamReader(wex.Response.GetResponseStream())
             Dim strContent As String = Respstream.ReadToEnd()
             Throw New Exception(strContent)

@@ -51,8 +51,8 @@ Public Class GetLatestVersion
                 System.IO.File.Delete(Application.LocalUserAppDataPath & "\setup.exe")
             End If
 
-            ' Set the maximum progress bar value to the file size
-            progress.Maximum = oHTTPResponse.GetResponseHeader("Content-Length")
+            ' Set the maximum progress bar value to the file size (-1 when the server sends none)
+            progress.Maximum = Math.Max(oHTTPResponse.ContentLength, 0)
 
             ' Create a new file locally for the download. 
             Dim oLocalFile As New System.IO.FileStream(Application.LocalUserAppDataPath & "\setup.exe", System.IO.FileMode.Create)
@@ -64,7 +64,7 @@ Public Class GetLatestVersion
             ' Read the downloaded file into a buffer
             Do
                 iBytesRead = oStream.Read(byBuffer, 0, 4096)
-                progress.Value += iBytesRead
+                progress.Value = Math.Min(progress.Value + iBytesRead, progress.Maximum)
 
                 ' Write the buffer contents to the local file
                 If iBytesRead > 0 Then

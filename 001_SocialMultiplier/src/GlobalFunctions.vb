@@ -228,7 +228,8 @@ Module GlobalFunctions
                     'Open main pinterest page to check login
                     If NavigateTo(email, wb, "https://www.pinterest.com/logout/", 20, False) Then
                         Try
-                            While wb.Document.Url.ToString.IndexOf("/logout") <= 0 And wb.Document.Url.ToString.IndexOf("logged_out=true") <= 0
+                            Dim dm As Date = Now.AddSeconds(20)
+                            While wb.Document.Url.ToString.IndexOf("/logout") <= 0 And wb.Document.Url.ToString.IndexOf("logged_out=true") <= 0 And Now < dm
                                 Application.DoEvents()
                             End While
                             Wait(1)
@@ -258,7 +259,8 @@ Module GlobalFunctions
                                         Application.DoEvents()
                                         btn.InvokeMember("click")
                                         Wait(1)
-                                        While btn.InnerText IsNot Nothing
+                                        dm = Now.AddSeconds(20)
+                                        While btn.InnerText IsNot Nothing And Now < dm
                                             Application.DoEvents()
                                         End While
                                         steps += 1
@@ -313,7 +315,7 @@ Module GlobalFunctions
             End If
 
             'Success
-            g_pusername = pinprofile.username
+            If pinprofile.username <> "" Then g_pusername = pinprofile.username
             pinprofile.cookies = wb.Document.Cookie
             g_pinterest_profiles(email) = pinprofile
             SavePinterestProfiles()
@@ -322,6 +324,8 @@ Module GlobalFunctions
         Catch ex As Exception
             'Failed
             Return False
+        Finally
+            If TypeOf wb Is WebBrowserEx Then wb.DownloadControlFlags = downloadflags
         End Try
     End Function
 
@@ -397,6 +401,9 @@ Module GlobalFunctions
         Dim intptrStruct As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(lifsi))
         Marshal.StructureToPtr(lifsi, intptrStruct, True)
         Dim iReturn As Boolean = InternetSetOption(IntPtr.Zero, 38, intptrStruct, Marshal.SizeOf(lifsi))
+        Marshal.FreeHGlobal(lifsi.proxy)
+        Marshal.FreeHGlobal(lifsi.proxyBypass)
+        Marshal.FreeCoTaskMem(intptrStruct)
     End Sub
 
     'Disable proxy
@@ -404,6 +411,7 @@ Module GlobalFunctions
         Dim regKey As Microsoft.Win32.RegistryKey
         regKey = Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Internet Settings", True)
         regKey.SetValue("ProxyEnable", 0)
+        regKey.Close()
     End Sub
 
     'Use proxy profile
@@ -454,7 +462,8 @@ Module GlobalFunctions
     Friend Sub ChangeCookieFolder(ByVal account As String)
         Dim regKey As Microsoft.Win32.RegistryKey
         regKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Explorer\User Shell Folders", True)
-        regKey.SetValue("Cookies", "C:\Users\DemoUser\AppData\Local\Microsoft\Windows\INetCookies")
+        regKey.SetValue("Cookies", Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\Microsoft\Windows\INetCookies\" & account)
+        regKey.Close()
     End Sub
 
     'Add cookies to pinterest WebBrowser control

@@ -84,8 +84,8 @@ Partial Public Class MainForm
                                     For Each child As HtmlElement In elem.GetElementsByTagName("span")
                                         If child.GetAttribute("className") = "boardPinCount" Then
                                             'pins.... its in the simplest format, just a number, but it can be like 21k
-                                            Dim pinstring As String = child.InnerText.Trim.Replace(",", "").Replace(" ", "").Replace("følgere", "")
-                                            newboard.pins = CLng(pinstring)
+                                            Dim pinstring As String = child.InnerText.Trim.Replace(",", "").Replace(" ", "").Replace("følgere", "").Replace("Pins", "")
+                                            newboard.pins = Val(pinstring) * If(pinstring.EndsWith("k"), 1000, 1)
                                         End If
                                     Next
 
@@ -181,20 +181,21 @@ Partial Public Class MainForm
                                         'pins.... its in the simplest format, just a number, but it can be like 21k
                                         Dim pinstring As String = e.InnerText.Trim.Replace(",", "").Replace(" ", "").Replace("følgere", "")
                                         ' Pin counts end with a unit after stripping: "21k Pins"
-                                        ' becomes "21kPins", loses "kPins" and is multiplied to
-                                        ' 21000, while "1,234 Pins" becomes "1234Pins" and then
-                                        ' "1234".
-                                        If pinstring.EndsWith("kPins") Then
-                                            pinstring = pinstring.Replace("kPins", "")
+                                        ' becomes "21kPins" and "21k" stays "21k"; both lose the
+                                        ' unit and are multiplied to 21000, while "1,234 Pins"
+                                        ' becomes "1234Pins" and then "1234".
+                                        If pinstring.EndsWith("kPins") Or pinstring.EndsWith("k") Then
+                                            pinstring = pinstring.Replace("Pins", "").Replace("k", "")
                                             ' The product is stored back into the String variable,
-                                            ' so CLng below converts "21000" again.
-                                            pinstring = CLng(pinstring) * 1000
+                                            ' so Val below converts "21000" again.
+                                            pinstring = Val(pinstring) * 1000
                                         ElseIf pinstring.EndsWith("Pins") Then
                                             pinstring = pinstring.Replace("Pins", "")
                                         End If
                                         ' A board whose span has no boardPinCount class keeps its
-                                        ' default pins value.
-                                        newboard.pins = CLng(pinstring)
+                                        ' default pins value; a unit word left after the number
+                                        ' is ignored.
+                                        newboard.pins = Val(pinstring)
                                     End If
                                 Next
                                 ' Boards are collected in page order, and each URL appears only

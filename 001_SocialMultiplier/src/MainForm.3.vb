@@ -82,7 +82,7 @@ Partial Public Class MainForm
                             ' Cancellation is only noticed here, per scanned div, so a stop takes
                             ' effect between elements and not during Wait calls.
                             If Me.btnPinterestFollow.Text = "Stopping..." Then
-                                ShowStatus("(" & account & ") " & "Canceled [" & followsused.Count & " followed]", False)
+                                ShowStatus("(" & account & ") " & "Canceled [" & followingcount & " followed]", False)
                                 Me.btnPinterestFollow.Text = "Follow Board Followers"
                                 cancelled = True
                                 Return followingcount
@@ -199,12 +199,12 @@ Partial Public Class MainForm
                                         Return followingcount
                                     End If
 
-                                    ' Counts every user card seen, followed or not. The total is
+                                    ' Counts every user card seen, followed or not, once per call
+                                    ' even though each pass rescans the cards. The total is
                                     ' compared with board.followers to decide whether to load
                                     ' more.
                                     If htmlel.GetAttribute("className").IndexOf("User") > -1 Then
                                         Application.DoEvents()
-                                        maxfollowers = maxfollowers + 1
                                         Dim username As String = ""
 
                                         ' The display name comes from the first h4 with class
@@ -222,6 +222,7 @@ Partial Public Class MainForm
                                         ' missing or already shows another state.
                                         If username.Length > 0 AndAlso (Not followsused.ContainsKey(username)) Then
                                             followsused.Add(username, True)
+                                            maxfollowers = maxfollowers + 1
                                             For Each hel As System.Windows.Forms.HtmlElement In htmlel.GetElementsByTagName("button")
                                                 ' Only a button showing exactly "Follow" is clicked,
                                                 ' so users who are already followed, whose button

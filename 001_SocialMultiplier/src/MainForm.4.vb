@@ -393,6 +393,9 @@ startagain:
 
         Catch ex As Exception
 
+            If Not fs Is Nothing Then
+                fs.Close()
+            End If
             current_tries += 1
             ' Trace: failures 1 to 4 wait three seconds and call LoadSettings again. The fifth
             ' failure resets the counter and shows the error.
@@ -543,6 +546,9 @@ startagain:
             End If
 
         Catch ex As Exception
+            If Not fs Is Nothing Then
+                fs.Close()
+            End If
             ShowError("There was a problem loading the Pinterest schedules.", ex)
         End Try
 
@@ -555,12 +561,16 @@ startagain:
     Friend Sub SavePinterestSchedules()
 
         Dim binary As New BinaryFormatter
+        Dim fs As FileStream
 
         Try
-            Dim fs As New FileStream(Application.LocalUserAppDataPath & "\pinterest_schedules.dat", FileMode.Create)
+            fs = New FileStream(Application.LocalUserAppDataPath & "\pinterest_schedules.dat", FileMode.Create)
             binary.Serialize(fs, g_pinterest_schedules)
             fs.Close()
         Catch ex As Exception
+            If Not fs Is Nothing Then
+                fs.Close()
+            End If
             ShowError("There was a problem saving the Pinterest profiles.", ex)
         End Try
 

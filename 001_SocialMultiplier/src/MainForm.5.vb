@@ -118,6 +118,9 @@ Partial Public Class MainForm
                 g_pinterest_invites = New ArrayList()
             End If
         Catch ex
+            If Not stream Is Nothing Then
+                stream.Close()
+            End If
             ShowError("There was a problem loading the Pinterest group invites.", ex)
         End Try
     End Sub
@@ -303,9 +306,13 @@ Partial Public Class MainForm
             edit_pinterest_profile.proxypass = npinterestprofile.txtProxyPass.Text
             edit_pinterest_profile.username = npinterestprofile.txtUsername.Text
 
-            'Save the updated profile to the collection
+            'Save the updated profile to the collection, under its new email if that changed
+            g_pinterest_profiles.Remove(cboPinterestProfile.Text)
             g_pinterest_profiles(edit_pinterest_profile.email) = edit_pinterest_profile
             SavePinterestProfiles()
+            cboPinterestProfile.Items.Remove(cboPinterestProfile.Text)
+            cboPinterestProfile.Items.Add(edit_pinterest_profile.email)
+            cboPinterestProfile.SelectedIndex = cboPinterestProfile.Items.Count - 1
         End If
 
         npinterestprofile.Close()

@@ -235,6 +235,7 @@ Partial Public Class MainForm
             AddPinterestGroupInvite(frmInvite.GroupInvite)
         End If
         frmInvite.Close()
+        frmInvite.Dispose()
     End Sub
 
     Friend Sub AddPinterestGroupInvite(ByVal invite As PinterestGroupInvite)
@@ -314,6 +315,7 @@ Partial Public Class MainForm
             End If
             frmInvite.Close()
         End If
+        frmInvite.Dispose()
     End Sub
 
     Private Sub btnPinterestInvitesDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPinterestInvitesDelete.Click
@@ -487,12 +489,16 @@ Partial Public Class MainForm
             Dim server As New EasyHttp
             server.Send("http://support.example/sm/error_log.php", "ex=" & HttpUtility.UrlEncode(ex.ToString), EasyHttp.HTTPMethod.HTTP_POST, "")
         Catch eex As Exception
-
+            If Not fs Is Nothing Then
+                fs.Close()
+            End If
         End Try
         If (g_status Is Nothing) Then
             g_status = status
         End If
-        g_status.Text = "An error occured and was reported for debugging (" & ex.Message & ")"
+        If Not (TypeOf g_status Is String) Then
+            g_status.Text = "An error occured and was reported for debugging (" & ex.Message & ")"
+        End If
     End Sub
 
     Private Sub btnAffiliates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAffiliates.Click

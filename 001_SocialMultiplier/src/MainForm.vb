@@ -66,7 +66,7 @@ Partial Public Class MainForm
     "Mozilla/5.0 (Windows NT 6.1; WOW64) AppleWebKit/537.36 (KHTML, like Gecko) Chrome/42.0.2311.90 Safari/537.36", ' Chrome Windows 7
     "Mozilla/5.0 (iPhone; CPU iPhone OS 8_2 like Mac OS X)",
     "AppleWebKit/600.1.4 (KHTML, like Gecko) Version/8.0 Mobile/12D508 Safari/600.1.4", ' iPhone Safari
-    "Mozilla/5.0 (Macintosh; Intel Mac OS X 10_10_3) AppleWebKit/537.36 (KHTML, like Gecko) Chrome/41.0.2272.118 Safari/537.36}"} ' Chrome Mac
+    "Mozilla/5.0 (Macintosh; Intel Mac OS X 10_10_3) AppleWebKit/537.36 (KHTML, like Gecko) Chrome/41.0.2272.118 Safari/537.36"} ' Chrome Mac
     Dim m_user_agent As String = ""
     Dim m_running As Boolean = False
     Dim m_pinning As Boolean = False

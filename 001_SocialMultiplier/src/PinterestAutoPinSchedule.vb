@@ -143,6 +143,7 @@ Public Class PinterestAutoPinSchedule
         ' each image and each round.
         If btnSearch.Text = "Stop" Then
             btnSearch.Text = "Stopping"
+            wb.Dispose()
             Exit Sub
         End If
         btnSearch.Text = "Stop"
@@ -150,6 +151,7 @@ Public Class PinterestAutoPinSchedule
         If txtKeywords.Text.Trim.Length = 0 Then
             ShowError("You must provide the search keywords.", Nothing)
             btnSearch.Text = "Find Images"
+            wb.Dispose()
             Exit Sub
         End If
         For Each url In txtKeywords.Lines
@@ -209,6 +211,7 @@ Public Class PinterestAutoPinSchedule
                                     s = parent.GetAttribute("href").IndexOf("&id=")
                                     s += 4
                                     endpos = parent.GetAttribute("href").IndexOf("&", s)
+                                    If endpos = -1 Then endpos = parent.GetAttribute("href").Length
                                     href = parent.GetAttribute("href").Substring(s, endpos - s)
                                 End If
                                 If href.Length > 0 Then
@@ -268,6 +271,7 @@ Public Class PinterestAutoPinSchedule
         Next
         status.Text = "Done."
         btnSearch.Text = "Find Images"
+        wb.Dispose()
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
@@ -399,7 +403,8 @@ Public Class PinterestAutoPinSchedule
 
     ''' <summary>
     ''' Appends the chosen schedule's URL keys, thumbnails and rows to what is already loaded;
-    ''' nothing is replaced.
+    ''' nothing is replaced. A URL key already loaded is kept once, and each row's thumbnail index
+    ''' moves past the thumbnails that were already there.
     ''' </summary>
     Private Sub btnLoadFromSchedule_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnLoadFromSchedule.Click
         Dim loadsched As New PinterestAutoPinLoadSchedule
@@ -408,12 +413,14 @@ Public Class PinterestAutoPinSchedule
             Application.DoEvents()
             Me.Cursor = Cursors.WaitCursor
             For Each s As String In loadsched.AutoPin.images.Keys
-                m_images.Add(s, True)
+                If Not m_images.ContainsKey(s) Then m_images.Add(s, True)
             Next
+            Dim offset As Integer = imgList.Images.Count
             For Each img As Image In loadsched.AutoPin.imageData
                 imgList.Images.Add(img)
             Next
             For Each litem As ListViewItem In loadsched.AutoPin.lvis
+                If litem.ImageIndex > -1 Then litem.ImageIndex += offset
                 lvwImages.Items.Add(litem)
             Next
             lblImageCount.Text = lvwImages.Items.Count & " Images Found"
@@ -586,6 +593,7 @@ Public Class PinterestAutoPinSchedule
                         End If
                         lvi.ImageIndex = imgList.Images.Count - 1
                         lvi = lvwImages.Items.Add(lvi)
+                        foundimages.Add(lvi)
                         lblImageCount.Text = lvwImages.Items.Count & " Images Found"
                         If btnFindPop.Text = "Stopping" Then
                             stopped = True
@@ -610,7 +618,6 @@ Public Class PinterestAutoPinSchedule
             End While
         End If
 
-        ' tries holds only the count from the last pass, not the total for the keyword.
-        status.Text = tries & " images found."
+        status.Text = foundimages.Count & " images found."
     End Sub
 End Class

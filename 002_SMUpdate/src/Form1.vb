@@ -5,6 +5,7 @@ Public Class Form1
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Show()
 
+        If Environment.GetCommandLineArgs.Length < 2 Then End
         Dim outputFile As String = Environment.GetCommandLineArgs(1)
 
         Try
@@ -17,17 +18,17 @@ Public Class Form1
             Dim hrwrs As HttpWebResponse = hwrq.GetResponse
             Dim smStream As Stream = hrwrs.GetResponseStream
 
-            If File.Exists(outputFile) Then File.Delete(outputFile)
+            ' -1 when the server sends no length
+            progress.Maximum = Math.Max(hrwrs.ContentLength, 0)
 
-            progress.Maximum = CType(hrwrs.GetResponseHeader("Content-Length"), Integer)
-
-            Dim strmOutput As New FileStream(outputFile, FileMode.Create)
+            ' The download goes to a file beside the program, which replaces it only once complete
+            Dim strmOutput As New FileStream(outputFile & ".download", FileMode.Create)
             Dim fileWriter As New BinaryWriter(strmOutput)
 
             Dim totlen As Integer = 0
             Do
                 totlen = smStream.Read(dataBuffer, 0, 4096)
-                progress.Value += totlen
+                progress.Value = Math.Min(progress.Value + totlen, progress.Maximum)
                 If totlen > 0 Then
                     fileWriter.Write(dataBuffer, 0, totlen)
                 End If
@@ -36,6 +37,8 @@ Public Class Form1
 
             fileWriter.Close()
             hrwrs.Close()
+            If File.Exists(outputFile) Then File.Delete(outputFile)
+            File.Move(outputFile & ".download", outputFile)
 
             System.Diagnostics.Process.Start(outputFile, "/nologin " & Now.Ticks)
             End

@@ -41,6 +41,8 @@ End Class
 
 Public Class Tool
     Public Name As String, Version As String, File As String
+    ''' <summary>The file is sent without a Content-Length header, until the connection closes.</summary>
+    Public NoLength As Boolean
 End Class
 
 Public Class BlogPage

@@ -24,7 +24,7 @@ Public Class Request
 End Class
 
 Public Class Response
-    Public Status As Integer = 200, ContentType As String = "text/html; charset=utf-8", Body As Byte() = {}
+    Public Status As Integer = 200, ContentType As String = "text/html; charset=utf-8", Body As Byte() = {}, NoLength As Boolean
     Public Headers As New List(Of String)
     Public Shared Function Text(s As String, Optional type As String = "text/plain; charset=utf-8", Optional status As Integer = 200) As Response
         Return New Response With {.Body = Encoding.UTF8.GetBytes(s), .ContentType = type, .Status = status}
@@ -144,7 +144,7 @@ Partial Public Class Server
                 Dim head As New StringBuilder
                 head.Append("HTTP/1.1 " & resp.Status & " " & StatusText(resp.Status) & vbCrLf)
                 head.Append("Content-Type: " & resp.ContentType & vbCrLf)
-                head.Append("Content-Length: " & resp.Body.Length & vbCrLf)
+                If Not resp.NoLength Then head.Append("Content-Length: " & resp.Body.Length & vbCrLf)
                 head.Append("Cache-Control: no-cache" & vbCrLf & "Connection: close" & vbCrLf)
                 For Each hdr In resp.Headers
                     head.Append(hdr & vbCrLf)

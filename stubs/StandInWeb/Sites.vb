@@ -4,6 +4,7 @@
 
 Partial Public Class Server
     Private Const Sess As String = "_pinterest_sess"
+    Private Const FollowerBatch As Integer = 10
     Private Const Frame As String = "<iframe name=""actions"" style=""display:none""></iframe>"
     Private pngCache As New Dictionary(Of String, Byte())
 
@@ -89,7 +90,7 @@ Partial Public Class Server
                 For Each b In Boards.Where(Function(x) Matches(x.Name & " " & x.Description, w))
                     sb.Append("<div class=""boardCoverImage""><a class=""boardLinkWrapper"" href=""/" & b.Owner & "/" & b.Slug & "/"">" &
                         "<img class=""boardCover"" src=""http://i.pinimg.com/boards/" & b.Slug & ".png"" alt=""" & H(b.Name & "/" & b.Description & "/" & b.Owner) & """></a>" &
-                        "<span class=""boardPinCount"">" & b.PinCount.ToString("#,0") & "</span></div>" & vbLf)
+                        "<span class=""boardPinCount"">" & If(b.PinCount >= 10000, b.PinCount \ 1000 & "k", b.PinCount.ToString("#,0")) & "</span></div>" & vbLf)
                 Next
                 Return Html("Boards | Pinterest", "<h1>Boards for " & H(req.Param("q")) & "</h1>" & vbLf & sb.ToString())
             Case "/search/pins/"
@@ -177,7 +178,8 @@ Partial Public Class Server
         End If
         If seg.Length = 3 AndAlso seg(2) = "followers" Then
             If u Is Nothing Then Return NeedLogin()
-            Dim sb As New StringBuilder
+            ' The first batch of followers is in the page; each click on More adds the next batch.
+            Dim sb As New StringBuilder, batches As New List(Of String), i = 0
             For Each n In Enumerable.Reverse(bd2.Followers)
                 Dim f = FindUser(n), followed = u.Follows.Contains(n, StringComparer.OrdinalIgnoreCase)
                 sb.Append("<div class=""User""><h4 class=""fullname"">" & H(If(f Is Nothing, n, f.FullName)) & "</h4>")
@@ -185,9 +187,16 @@ Partial Public Class Server
                     sb.Append("<form method=""post"" action=""" & If(followed, "/unfollow/", "/follow/") & """ target=""actions""><input type=""hidden"" name=""user"" value=""" & H(n) & """>" &
                         "<button class=""UserFollowButton"">" & If(followed, "Unfollow", "Follow") & "</button></form>")
                 End If
-                sb.Append("</div>" & vbLf)
+                sb.Append("</div>")
+                i += 1
+                If i Mod FollowerBatch = 0 OrElse i = bd2.Followers.Count Then batches.Add(sb.ToString()) : sb.Clear()
             Next
-            Return Html("Followers of " & bd2.Name & " | Pinterest", "<h1>" & bd2.Followers.Count & " followers of " & H(bd2.Name) & "</h1>" & vbLf & sb.ToString() & Frame,
+            Dim more = If(batches.Count < 2, "", "<button class=""moreItems"" type=""button"">More</button><script>var more = ['" & String.Join("', '", batches.Skip(1)) & "'];" &
+                "document.addEventListener('click', function (e) { if (e.target.className != 'moreItems') return;" &
+                "var d = document.createElement('div'); d.innerHTML = more.shift(); document.getElementById('followerList').appendChild(d);" &
+                "if (more.length == 0) e.target.parentNode.removeChild(e.target); });</script>")
+            Return Html("Followers of " & bd2.Name & " | Pinterest", "<h1>" & bd2.Followers.Count & " followers of " & H(bd2.Name) & "</h1>" & vbLf &
+                "<div id=""followerList"">" & batches.FirstOrDefault() & "</div>" & more & Frame,
                 "<meta property=""pinterestapp:followers"" content=""" & bd2.Followers.Count & """>")
         End If
         If seg.Length = 3 AndAlso seg(2) = "invite" Then
@@ -239,7 +248,7 @@ Partial Public Class Server
             If seg.Length > 2 AndAlso Tools.TryGetValue(seg(2), t) Then
                 Dim bytes = If(t.File IsNot Nothing AndAlso File.Exists(t.File), File.ReadAllBytes(t.File),
                                Encoding.UTF8.GetBytes("Stand-in setup file for " & t.Name & " " & t.Version & vbLf))
-                Return New Response With {.Body = bytes, .ContentType = "application/octet-stream"}
+                Return New Response With {.Body = bytes, .ContentType = "application/octet-stream", .NoLength = t.NoLength}
             End If
             Return Response.Text("No such file", , 404)
         End If

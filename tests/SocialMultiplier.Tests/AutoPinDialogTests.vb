@@ -108,20 +108,25 @@ Public Class AutoPinDialogTests
     End Sub
 
     <Fact>
-    Public Sub LoadImagesFromScheduleAppendsAnotherSchedulesImages()
+    Public Sub LoadImagesFromScheduleAppendsAnotherSchedulesImagesWithTheirOwnThumbnails()
         OnUI(Sub()
                  Dim d As PinterestAutoPinSchedule = OpenDialog()
                  Dim other As New PinterestAutoPinData With {.account = "tester@example.com", .board = "Recipes To Try", .lvis = New ArrayList,
-                                                             .images = New Hashtable From {{"http://www.bing.com/th/bing06.png", True}}, .imageData = New ArrayList}
-                 other.lvis.Add(New ListViewItem({"Quick pasta recipe", "http://www.bing.com/images/bing06.png", "http://blog.example/recipes/"}))
+                                                             .images = New Hashtable From {{"http://www.bing.com/th/bing06.png", True}}, .imageData = New ArrayList From {New Drawing.Bitmap(16, 16)}}
+                 other.lvis.Add(New ListViewItem({"Quick pasta recipe", "http://www.bing.com/images/bing06.png", "http://blog.example/recipes/"}, 0))
                  g_pinterest_autopins.Add(other)
-                 d.lvwImages.Items.Add("Already here")
-                 WhenShown(Of PinterestAutoPinLoadSchedule)(Sub(l)
-                                                                l.lvwSchedules.Items(0).Selected = True
-                                                                l.btnOK.PerformClick()
-                                                            End Sub)
-                 d.btnLoadFromSchedule.PerformClick()
-                 Assert.Equal({"Already here", "Quick pasta recipe"}, Titles(d))
+                 d.imgList.Images.Add(New Drawing.Bitmap(16, 16))
+                 d.lvwImages.Items.Add("Already here", 0)
+                 For Each time As Integer In {1, 2} ' the same schedule twice
+                     WhenShown(Of PinterestAutoPinLoadSchedule)(Sub(l)
+                                                                    l.lvwSchedules.Items(0).Selected = True
+                                                                    l.btnOK.PerformClick()
+                                                                End Sub)
+                     d.btnLoadFromSchedule.PerformClick()
+                 Next
+                 Assert.Equal({"Already here", "Quick pasta recipe", "Quick pasta recipe"}, Titles(d))
+                 Assert.Equal({0, 1, 2}, d.lvwImages.Items.Cast(Of ListViewItem).Select(Function(i) i.ImageIndex).ToArray)
+                 Assert.Equal(3, d.imgList.Images.Count)
                  Assert.Equal(1, other.lvis.Count)
                  d.Close()
              End Sub)

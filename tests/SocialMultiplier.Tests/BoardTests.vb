@@ -30,6 +30,9 @@ Public Class BoardTests
                  Assert.Equal("Done [2 boards found]", f.status.Text)
                  f.btnPinterestClearBoards.PerformClick()
                  Assert.Equal(0, f.lvwPinterestBoards.Items.Count)
+                 f.txtPinterestKeywords.Text = "sourdough"
+                 f.btnPinterestFind.PerformClick()
+                 Assert.Equal(New String() {"Sourdough Bread|Starters and loaves for home bakers|dave|21000|-"}, rows()) ' shown as 21k
                  f.Close()
              End Sub)
     End Sub

@@ -36,7 +36,7 @@ Public Class BulkTests
     End Sub
 
     <Fact>
-    Public Sub ReplacePinTextEditsTheAccountsPinsUntilStopped()
+    Public Sub ReplacePinTextEditsTheAccountsMatchingPinsUntilTheyRunOutOrItIsStopped()
         OnUI(Sub()
                  Dim f As MainForm = StartMainForm()
                  AddTester(f)
@@ -46,29 +46,35 @@ Public Class BulkTests
                  End SyncLock
                  f.btnPinterestBulkModifyPins.PerformClick()
                  Dim b As BulkPinModification = Application.OpenForms.OfType(Of BulkPinModification).Last
+                 ' Stop, as a user would, once stopNow() holds, or after 90 seconds.
+                 Dim stopper As New Timer With {.Interval = 50}, stopAt As Date, stopNow As Func(Of Boolean) = Function() False
+                 AddHandler stopper.Tick, Sub()
+                                              SyncLock m_server
+                                                  If Not stopNow() AndAlso Now < stopAt Then Return
+                                              End SyncLock
+                                              stopper.Stop() : b.btnReplace.PerformClick()
+                                          End Sub
+                 Dim run As Action(Of String) = Sub(expected)
+                                                    stopAt = Now.AddSeconds(90) : stopper.Start()
+                                                    b.btnReplace.PerformClick()
+                                                    stopper.Stop()
+                                                    Assert.Equal({expected, "Replace Pin Text"}, {b.status.Text, b.btnReplace.Text})
+                                                End Sub
+                 b.chkCaseSensitive.Checked = True
+                 run("Done. 0 replacements made.") ' an empty find text matches no pin
+                 b.chkCaseSensitive.Checked = False
                  b.txtFind.Text = "TOMATO"
                  b.txtReplace.Text = "{Roma|Cherry} tomato"
                  b.cboReplaceIn.SelectedIndex = 0
-                 ' Stop, as a user would, ten seconds (a few passes) after the tester's pins that mention tomato
-                 ' were saved, or after 90 seconds.
-                 Dim stopper As New Timer With {.Interval = 500}, stopAt As Date = Now.AddSeconds(90), saved As Boolean = False
-                 AddHandler stopper.Tick, Sub()
-                                              SyncLock m_server
-                                                  If Not saved AndAlso mine.All(Function(p) p.Edits > 0) Then saved = True : stopAt = Now.AddSeconds(10)
-                                              End SyncLock
-                                              If Now > stopAt Then stopper.Stop() : b.btnReplace.PerformClick()
-                                          End Sub
-                 stopper.Start()
-                 b.btnReplace.PerformClick()
-                 stopper.Stop()
-                 Assert.Equal("Replace Pin Text", b.btnReplace.Text)
-                 Assert.Equal("Aborted (2 replacements made)", b.status.Text)
+                 run("Done. 2 replacements made.")
                  SyncLock m_server
                      Assert.Equal(2, mine.Length)
                      Assert.All(mine, Sub(p) Assert.Equal(1, p.Edits))
                      Assert.All(mine, Sub(p) Assert.Matches("^(Easy )?(Roma|Cherry) tomato ", p.Description))
                      Assert.All(m_server.Pins, Sub(p) Assert.StartsWith("http://blog.example/", p.Link))
                  End SyncLock
+                 stopNow = Function() mine.Any(Function(p) p.Edits > 1)
+                 run("Aborted (1 replacements made)")
                  b.Close()
                  f.Close()
              End Sub)

@@ -30,6 +30,12 @@ Public Class ErrorLogTests
     End Sub
 
     <Fact>
+    Public Sub AReportThatCannotReachTheSupportSiteFailsWithTheNetworkError()
+        m_server.Stop()
+        Assert.Throws(Of Net.WebException)(Sub() Call New EasyHttp().Send("http://support.example/sm/error_log.php", "ex=x", EasyHttp.HTTPMethod.HTTP_POST, ""))
+    End Sub
+
+    <Fact>
     Public Sub HelpAndAffiliatesOpenTheSupportSiteInTheDefaultBrowser()
         Dim log As String = Path.Combine(Path.GetTempPath(), "xdg-open-" & Guid.NewGuid.ToString("N") & ".log")
         Environment.SetEnvironmentVariable("XDG_OPEN_LOG", log)

@@ -30,6 +30,20 @@ Public Class FollowTests
     End Sub
 
     <Fact>
+    Public Sub FollowGoesThroughEveryBatchOfABigBoardsFollowers()
+        OnUI(Sub()
+                 Dim f As MainForm = StartMainForm()
+                 AddProfile(f, "tester@example.com", "secret", "tester")
+                 f.txtPinterestKeywords.Text = "sourdough"
+                 f.btnPinterestFind.PerformClick()
+                 f.lvwPinterestBoards.Items(0).Selected = True
+                 f.btnPinterestFollow.PerformClick()
+                 Assert.Equal(Enumerable.Range(301, 25).Select(Function(i) "user0" & i).OrderBy(Function(n) n).ToArray, Follows("tester").Where(Function(n) n >= "user0301").OrderBy(Function(n) n).ToArray)
+                 f.Close()
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub StopEndsTheWholeRunAndTheButtonStartsTheNextRunAtOnce()
         OnUI(Sub()
                  Dim f As MainForm = StartMainForm()

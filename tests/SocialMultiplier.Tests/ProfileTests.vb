@@ -31,20 +31,24 @@ Public Class ProfileTests
                  Assert.Contains("The two passwords do not match.", shown)
                  Assert.Equal("tester@example.com", f.cboPinterestProfile.Text)
                  WhenShown(Of NewPinterestProfile)(Sub(d)
+                                                       d.txtEmail.Text = "renamed@example.com"
                                                        d.txtUsername.Text = "tester2"
                                                        d.btnOK.PerformClick()
                                                    End Sub)
                  f.btnPinterestEditProfile.PerformClick()
+                 Assert.Equal({"renamed@example.com"}, g_pinterest_profiles.Keys.Cast(Of String).ToArray)
+                 Assert.Equal({"renamed@example.com"}, f.cboPinterestProfile.Items.Cast(Of String).ToArray)
+                 Assert.Equal("renamed@example.com", f.cboPinterestProfile.Text)
                  AddProfile(f, "heavy@example.com", "secret", "heavy")
-                 g_pinterest_schedules.Add(New PinterestSchedule With {.account = "tester@example.com", .keywords = "garden"})
+                 g_pinterest_schedules.Add(New PinterestSchedule With {.account = "renamed@example.com", .keywords = "garden"})
                  g_pinterest_schedules.Add(New PinterestSchedule With {.account = "heavy@example.com", .keywords = "recipes"})
                  f.SavePinterestSchedules()
                  f.Close()
 
                  f = StartMainForm(wipe:=False)
-                 Assert.Equal("tester2", CType(g_pinterest_profiles("tester@example.com"), PinterestProfile).username)
-                 Assert.Equal("secret", CType(g_pinterest_profiles("tester@example.com"), PinterestProfile).password)
-                 f.cboPinterestProfile.SelectedItem = "tester@example.com"
+                 Assert.Equal("tester2", CType(g_pinterest_profiles("renamed@example.com"), PinterestProfile).username)
+                 Assert.Equal("secret", CType(g_pinterest_profiles("renamed@example.com"), PinterestProfile).password)
+                 f.cboPinterestProfile.SelectedItem = "renamed@example.com"
                  AnswerMessageBox(DialogResult.Yes)
                  f.btnProfileDelete.PerformClick()
                  f.Close()

@@ -54,6 +54,9 @@ Public Class UpdateTests
     Public Sub SMUpdateStartedAsTheReadmeSaysDownloadsOverTheGivenFileAndStartsIt()
         Dim target As String = Path.Combine(m_dir, "SocialMultiplier.exe")
         File.WriteAllText(target, "old")
+        SyncLock m_server
+            m_server.Tools("smu").NoLength = True ' the length is not known until the download ends
+        End SyncLock
         Dim psi As New ProcessStartInfo("bash", """" & Path.Combine(Root, "stubs", "start.sh") & """ SMUpdate """ & target & """") With {.UseShellExecute = False}
         psi.EnvironmentVariables("XDG_DATA_HOME") = Path.Combine(m_dir, "data")
         psi.EnvironmentVariables("STANDIN_PORT") = m_server.Port.ToString
