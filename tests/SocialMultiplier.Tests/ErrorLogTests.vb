@@ -30,9 +30,9 @@ Public Class ErrorLogTests
     End Sub
 
     <Fact>
-    Public Sub AReportThatCannotReachTheSupportSiteFailsWithTheNetworkError()
+    Public Sub ARequestThatCannotReachTheSupportSiteFailsWithTheNetworkError()
         m_server.Stop()
-        Assert.Throws(Of Net.WebException)(Sub() Call New EasyHttp().Send("http://support.example/sm/error_log.php", "ex=x", EasyHttp.HTTPMethod.HTTP_POST, ""))
+        Assert.Throws(Of Net.WebException)(Sub() Call New EasyHttp().Send("http://support.example/socialmultiplier/index.php?action=versions"))
     End Sub
 
     <Fact>
