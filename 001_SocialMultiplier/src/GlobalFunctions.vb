@@ -309,11 +309,6 @@ Module GlobalFunctions
                 End If
             End If
 
-            'Enable images on wb if necessary
-            If TypeOf wb Is WebBrowserEx Then
-                wb.DownloadControlFlags = downloadflags
-            End If
-
             'Success
             If pinprofile.username <> "" Then g_pusername = pinprofile.username
             pinprofile.cookies = wb.Document.Cookie
@@ -325,7 +320,10 @@ Module GlobalFunctions
             'Failed
             Return False
         Finally
-            If TypeOf wb Is WebBrowserEx Then wb.DownloadControlFlags = downloadflags
+            'Enable images on wb if necessary, whichever way the login ends
+            If TypeOf wb Is WebBrowserEx Then
+                wb.DownloadControlFlags = downloadflags
+            End If
         End Try
     End Function
 

@@ -12,16 +12,21 @@ Public Class FollowTests
         End SyncLock
     End Function
 
+    ''' <summary>Searches the keywords, selects the first board found and follows its followers.</summary>
+    Private Shared Sub FollowTheFirstBoardFound(ByVal f As MainForm, ByVal keywords As String)
+        f.txtPinterestKeywords.Text = keywords
+        f.btnPinterestFind.PerformClick()
+        f.lvwPinterestBoards.Items(0).Selected = True
+        f.btnPinterestFollow.PerformClick()
+    End Sub
+
     <Fact>
     Public Sub FollowSkipsUsersAlreadyFollowedAndStopsAtTheHourlyCap()
         OnUI(Sub()
                  Dim f As MainForm = StartMainForm()
                  AddProfile(f, "tester@example.com", "secret", "tester")
                  f.numPinterestMaxFollows.Value = 3
-                 f.txtPinterestKeywords.Text = "vegetable"
-                 f.btnPinterestFind.PerformClick()
-                 f.lvwPinterestBoards.Items(0).Selected = True
-                 f.btnPinterestFollow.PerformClick()
+                 FollowTheFirstBoardFound(f, "vegetable")
                  Assert.Equal("(tester@example.com) Max follows reached for this hour [3]", f.status.Text)
                  Assert.Equal(New String() {"alice", "user0102", "user0104", "user0113", "user0201", "user0106", "user0105", "user0103"}, Follows("tester"))
                  Assert.Equal(3, g_settings("lasthourcount_tester@example.com"))
@@ -34,10 +39,7 @@ Public Class FollowTests
         OnUI(Sub()
                  Dim f As MainForm = StartMainForm()
                  AddProfile(f, "tester@example.com", "secret", "tester")
-                 f.txtPinterestKeywords.Text = "sourdough"
-                 f.btnPinterestFind.PerformClick()
-                 f.lvwPinterestBoards.Items(0).Selected = True
-                 f.btnPinterestFollow.PerformClick()
+                 FollowTheFirstBoardFound(f, "sourdough")
                  Assert.Equal(Enumerable.Range(301, 25).Select(Function(i) "user0" & i).OrderBy(Function(n) n).ToArray, Follows("tester").Where(Function(n) n >= "user0301").OrderBy(Function(n) n).ToArray)
                  f.Close()
              End Sub)
