@@ -460,7 +460,7 @@ Partial Public Class MainForm
         Dim hash_errors As New Hashtable
         Dim arr_errors As New ArrayList
         Try
-            ' #102 - out of memory exception
+            ' out of memory exception
             If (ex.ToString.IndexOf("Insufficient memory") > -1) Then
                 Process.Start(Application.ExecutablePath, "/nologin " & Now.Ticks)
                 End

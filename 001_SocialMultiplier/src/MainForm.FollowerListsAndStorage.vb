@@ -180,7 +180,7 @@ startagain:
             ' loop_counter starts at 0, so a first pass that finds no follows at all counts as a
             ' stall.
             loop_counter = 0
-            ' i is never changed in the shown code, so this loop ends only through its Exit Do
+            ' i is never changed, so this loop ends only through its Exit Do
             ' statements.
             Do While i < 2
 

@@ -1,6 +1,6 @@
 ' Stand-in for the live sites' pages: www.pinterest.com, www.bing.com image search, updates.example,
 ' support.example and blog.example, computed from the data and the request with exactly the markup
-' the program reads (see /work/shared/stand-ins.md §3), plus PNG images drawn on request.
+' the program reads, plus PNG images drawn on request.
 
 Partial Public Class Server
     Private Const Sess As String = "_pinterest_sess"

@@ -102,7 +102,7 @@ Public Module Harness
 End Module
 
 ''' <summary>Helpers for the auto-pin, bulk, settings, update and support tests.</summary>
-Public Module Harness6
+Public Module JobHarness
     ''' <summary>Adds the stand-in's tester account as the program keeps it and selects it.</summary>
     Public Function AddTester(ByVal f As MainForm) As String
         AddProfile(f, "tester@example.com", "secret", "tester")
@@ -165,8 +165,8 @@ Public Module Harness6
     End Function
 End Module
 
-' Issue 5 helpers: profiles, message box text, and the program started as its own process.
-Public Module Harness5
+' Helpers: profiles, message box text, and the program started as its own process.
+Public Module ProfileAndProcessHarness
     ''' <summary>Adds a profile as the New Profile dialog leaves it, saved and selected.</summary>
     Public Sub AddProfile(ByVal f As MainForm, ByVal email As String, ByVal password As String, ByVal username As String)
         g_pinterest_profiles(email) = New PinterestProfile With {.email = email, .password = password, .username = username}
