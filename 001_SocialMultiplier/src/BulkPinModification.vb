@@ -30,7 +30,7 @@ Public Class BulkPinModification
         Dim b_newText As String = ""
         Dim b_pinCount As Integer = 0
         browser.ScriptErrorsSuppressed = True
-        browser.DownloadControlFlags = 1073760256
+        browser.DownloadControlFlags = WebBrowserDownloadControlFlags.SILENT Or WebBrowserDownloadControlFlags.PRAGMA_NO_CACHE Or WebBrowserDownloadControlFlags.DOWNLOADONLY
 
         ' The button text is the run state. A second click while a run is active re-enters this
         ' handler through Application.DoEvents, sets "Stopping..." and returns at once. The

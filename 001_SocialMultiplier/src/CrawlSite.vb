@@ -40,7 +40,7 @@ Public Class CrawlSite
 
         Dim wb As New WebBrowserEx
         wb.ScriptErrorsSuppressed = True
-        wb.DownloadControlFlags = 1073760256
+        wb.DownloadControlFlags = WebBrowserDownloadControlFlags.SILENT Or WebBrowserDownloadControlFlags.PRAGMA_NO_CACHE Or WebBrowserDownloadControlFlags.DOWNLOADONLY
 
         urls.Add(txtURL.Text.Trim)
 

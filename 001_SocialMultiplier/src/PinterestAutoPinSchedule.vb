@@ -539,7 +539,7 @@ Public Class PinterestAutoPinSchedule
         wb.ScriptErrorsSuppressed = True
         ' A fixed set of download-control flags for the WebBrowserEx, applied before the login
         ' navigation.
-        wb.DownloadControlFlags = &H40004000
+        wb.DownloadControlFlags = WebBrowserDownloadControlFlags.SILENT Or WebBrowserDownloadControlFlags.PRAGMA_NO_CACHE
         status.Text = "(" & cboAccount.Text & ") Logging into Pinterest..."
         If LoginToPinterest(wb, cboAccount.Text) Then
             For Each pc In txtKeywords.Lines
