@@ -20,9 +20,7 @@ Public Class BulkPinModification
     ''' scroll to load more. Progress goes to the status label.
     ''' </summary>
     Private Sub btnReplace_Click(sender As Object, e As EventArgs) Handles btnReplace.Click
-        Dim b_previousPinCount As Integer
         Dim b_currentPinCount As Integer
-        Dim b_lastCount As Integer
         Dim b_pin_replacment_count As Integer = 0
         Dim b_pinTextToEditBox As HtmlElement = Nothing
         Dim timeOutCounter As Integer = 0
@@ -66,7 +64,6 @@ Public Class BulkPinModification
                 ' stop check inside the div loop, or a pass that finds no pin, ends this loop.
                 While True
 
-                    b_lastCount = browser.Document.Body.InnerHtml.Length
                     b_currentPinCount = 0
 
                     For Each div As HtmlElement In browser.Document.GetElementsByTagName("div")
@@ -217,7 +214,6 @@ NextPin2:
                     ' the next pass.
                     Wait(3)
 
-                    b_previousPinCount = b_currentPinCount
                     ConserveMemory()
 
                 End While

@@ -13,7 +13,7 @@ Public Class FindPopularPins
     ''' the pin's first link as sub-items; the list is empty if NavigateTo does not return True.
     ''' </summary>
     Private Function FindPopularPinImages(ByRef wb As WebBrowser, account As String, keywords As String) As ArrayList
-        Dim images As New ArrayList, found As Boolean = False, stop_searching As Boolean = False, count As Integer = 0
+        Dim images As New ArrayList, stop_searching As Boolean = False, count As Integer = 0
         Dim img As HtmlElement, script As HtmlElement
 
         wb.ScriptErrorsSuppressed = True

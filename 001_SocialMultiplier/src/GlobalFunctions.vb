@@ -119,7 +119,7 @@ Module GlobalFunctions
 
             'Get pinprofile if an account is specified
             If account.Length > 0 Then
-                pinprofile = CType(g_pinterest_profiles.Item(account), PinterestProfile)
+                pinprofile = g_pinterest_profiles.Item(account)
             End If
 
             'Default until configured for other behavior
@@ -398,7 +398,7 @@ Module GlobalFunctions
         lifsi.proxyBypass = Marshal.StringToHGlobalAnsi("local")
         Dim intptrStruct As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(lifsi))
         Marshal.StructureToPtr(lifsi, intptrStruct, True)
-        Dim iReturn As Boolean = InternetSetOption(IntPtr.Zero, 38, intptrStruct, Marshal.SizeOf(lifsi))
+        InternetSetOption(IntPtr.Zero, 38, intptrStruct, Marshal.SizeOf(lifsi))
         Marshal.FreeHGlobal(lifsi.proxy)
         Marshal.FreeHGlobal(lifsi.proxyBypass)
         Marshal.FreeCoTaskMem(intptrStruct)

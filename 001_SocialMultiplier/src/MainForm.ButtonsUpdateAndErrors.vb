@@ -38,7 +38,7 @@ Partial Public Class MainForm
 
         lngMaxFollowers = InputBox("Maximum number of users to unfollow?", "Max Unfollows", "500")
 
-        Dim browser As New WebBrowser
+        Dim browser As WebBrowser
         wbWeb2.BringToFront()
         browser = wbWeb2
 
@@ -52,7 +52,7 @@ Partial Public Class MainForm
                 If (LoginToPinterest(browser, account)) Then
                     Dim hash_following As Hashtable = GetFollowerList(browser, account)
                     If (hash_following.Count > 0) Then
-                        Dim hash_purge As Hashtable = UnfollowNonReciprocatingFollows(browser, account, hash_following, intMaxFollowers, 24)
+                        UnfollowNonReciprocatingFollows(browser, account, hash_following, intMaxFollowers, 24)
                     End If
                 Else
                     status.Text = "Failed to login to Pinterest!"
@@ -178,7 +178,6 @@ Partial Public Class MainForm
             Catch ex As Exception
                 SaveErrorInfo("autopin", ex)
             End Try
-            Dim dateEndAuto As Date = Now         ' debug
         End If
 
     End Sub
@@ -456,7 +455,6 @@ Partial Public Class MainForm
     Private Sub SaveErrorInfo(ByVal desc As String, ByVal ex As Exception)
         Dim fthr As New BinaryFormatter
         Dim fs As FileStream
-        Dim i As Integer = 0
         Dim hash_errors As New Hashtable
         Dim arr_errors As New ArrayList
         Try

@@ -23,7 +23,6 @@ Partial Public Class MainForm
         Dim stream As FileStream
 
         Dim autopin As PinterestAutoPinData
-        Dim ex As Exception
 
         Try
             'Attempt to restore the backup if the file doesn't exist
@@ -54,7 +53,7 @@ Partial Public Class MainForm
                 ' timer loop can read Count safely.
                 g_pinterest_autopins = New ArrayList()
             End If
-        Catch ex
+        Catch ex As Exception
             ' stream is still Nothing when the failure came before the file was opened, such as
             ' during the backup copy.
             If Not stream Is Nothing Then stream.Close()
@@ -63,7 +62,6 @@ Partial Public Class MainForm
                 'Try to restore
                 If File.Exists(Application.LocalUserAppDataPath & "\pinterest_autopins_bak.dat") Then
                     If File.Exists(Application.LocalUserAppDataPath & "\pinterest_autopins.dat") Then
-                        Dim ex2 As Exception
                         Try
                             ' The recursive call below catches its own errors, so this inner Catch
                             ' only sees failures of the delete or the copy.
@@ -73,7 +71,7 @@ Partial Public Class MainForm
                             Wait(3)
 
                             LoadPinterestAutoPins(tries)
-                        Catch ex2
+                        Catch ex2 As Exception
                             'Do nothing
                         End Try
                     End If
@@ -97,7 +95,6 @@ Partial Public Class MainForm
         Dim stream As FileStream
 
         Dim invite As PinterestGroupInvite
-        Dim ex As Exception
 
         Try
             'Load the schedules
@@ -117,7 +114,7 @@ Partial Public Class MainForm
             Else
                 g_pinterest_invites = New ArrayList()
             End If
-        Catch ex
+        Catch ex As Exception
             If Not stream Is Nothing Then
                 stream.Close()
             End If
@@ -351,7 +348,6 @@ Partial Public Class MainForm
 
     Private Sub btnPinterestScheduleEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPinterestScheduleEdit.Click
         Dim pinterest_sched_form As PinterestScheduleForm = New PinterestScheduleForm
-        Dim existing_schedule As PinterestSchedule
 
         If lvwPinterestSchedule.SelectedIndices.Count > 0 Then
             ' Starts the dialog from the schedule stored in the selected row's Tag.
@@ -473,7 +469,6 @@ Partial Public Class MainForm
                     ' Lower priority keeps the child from starving this UI and the resource
                     ' monitor.
                     proc.PriorityClass = ProcessPriorityClass.BelowNormal
-                    Dim startdate As DateTime = Now
                     ' Pauses before checking the next schedule, so several due schedules start one
                     ' after another.
                     Wait(5)
@@ -621,7 +616,6 @@ Partial Public Class MainForm
                     proc = Process.Start(Application.ExecutablePath, "/runinvite " & i)
                     proc.PriorityClass = ProcessPriorityClass.BelowNormal
                     ReloadInvitesWhenEnded(proc)
-                    Dim startdate As DateTime = Now
                     Wait(5)
                 End If
             End If
@@ -639,7 +633,6 @@ Partial Public Class MainForm
         Dim mem_now As Single
         Dim mem_avail As Long
         Dim mem_total As ULong
-        Dim ex As Exception
 
         Try
             'CPU
@@ -674,7 +667,7 @@ Partial Public Class MainForm
             Else
                 statusMem.ForeColor = Color.Green
             End If
-        Catch ex
+        Catch ex As Exception
         End Try
     End Sub
 

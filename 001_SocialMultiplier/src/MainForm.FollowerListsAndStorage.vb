@@ -13,8 +13,6 @@ Partial Public Class MainForm
     ''' </summary>
     Friend Function GetGroupInviteFollowerList(ByRef wb As Object, ByVal invite As PinterestGroupInvite) As Hashtable
 
-        Dim i As Integer = 0
-
         Dim followers_counter As Integer = 0
         Dim start As Integer = 0
 
@@ -35,7 +33,6 @@ startagain:
             ' The follower total read from the page is the stop target: once this many cards have
             ' been counted, the list is taken as complete.
             Dim found_followers As Integer = GetFollowerCount(wb)
-            Dim found_following As Integer = GetFollowingCount(wb)
 
             Wait(5)
 
@@ -432,7 +429,7 @@ startagain:
 
                 cboPinterestProfile.Items.Clear()
                 For Each k As String In g_pinterest_profiles.Keys
-                    pinterest_profile = CType(g_pinterest_profiles(k), PinterestProfile)
+                    pinterest_profile = g_pinterest_profiles(k)
                     If pinterest_profile.username = "" Then
                         show_warning = True
                     End If

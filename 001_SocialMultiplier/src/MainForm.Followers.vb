@@ -329,7 +329,6 @@ restartfollow:
     ''' </summary>
     Friend Function GetBoardFollowerCount(ByRef wb As Object) As Integer
         Dim followers As Integer = 0
-        Dim account As String = ""
 
         For Each metatag As System.Windows.Forms.HtmlElement In wb.Document.GetElementsByTagName("meta")
             If metatag.OuterHtml.IndexOf("followers") > -1 Then
@@ -347,7 +346,6 @@ restartfollow:
     ''' </summary>
     Friend Function GetFollowerCount(ByRef wb As Object) As Integer
         Dim followers As Integer = 0
-        Dim account As String = ""
 
         For Each metatag As System.Windows.Forms.HtmlElement In wb.Document.GetElementsByTagName("meta")
             If metatag.OuterHtml.IndexOf("pinterestapp:followers") > -1 Then
@@ -365,7 +363,6 @@ restartfollow:
     ''' </summary>
     Friend Function GetFollowingCount(ByRef wb As Object) As Integer
         Dim followers As Integer = 0
-        Dim account As String = ""
 
         For Each metatag As System.Windows.Forms.HtmlElement In wb.Document.GetElementsByTagName("meta")
             If metatag.OuterHtml.IndexOf("pinterestapp:following") > -1 Then
@@ -388,8 +385,6 @@ restartfollow:
         Dim foundfcount As Integer = 0
         Dim foundprofiles As Integer = 0
 
-        Dim offset As Integer = 0
-
         ShowStatus("(" & account & ") " & "Getting list of followers ...", False)
         Application.DoEvents()
 
@@ -398,7 +393,6 @@ restartfollow:
             ' Do.
             If NavigateTo(account, wb, "https://www.pinterest.com/" & g_pusername & "/followers/", 20, False, False) Then
                 followers = GetFollowerCount(wb)
-                Dim fcount As Integer = GetFollowingCount(wb)
                 Wait(5)
 
                 'Get followers

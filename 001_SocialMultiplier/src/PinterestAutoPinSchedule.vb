@@ -128,15 +128,12 @@ Public Class PinterestAutoPinSchedule
     ''' </summary>
     Private Sub btnSearch_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSearch.Click
         Dim wb As New WebBrowser
-        Dim oimages As New ArrayList
-        Dim ttitles As New ArrayList
         Dim imgurls As New Hashtable
         Dim mids As New Hashtable
         Dim titles As New Hashtable
-        Dim surls As New Hashtable
         Dim serial As New Web.Script.Serialization.JavaScriptSerializer
         Dim m, s, endpos As Integer
-        Dim href, tag, url, pc, trackui As String
+        Dim href, url, pc, trackui As String
         trackui = ""
         ' Because the loop below calls Application.DoEvents, a second click re-enters this
         ' handler. It only switches the caption to "Stopping", which the running loop checks after
@@ -185,7 +182,6 @@ Public Class PinterestAutoPinSchedule
                         If Not elem.GetAttribute("href") Is Nothing AndAlso elem.GetAttribute("href").IndexOf("/images/search?") > -1 Then
                             If Not elem.GetAttribute("m") Is Nothing AndAlso elem.GetAttribute("m").Length > 0 Then
                                 'Find URL and full size image
-                                tag = elem.GetAttribute("m")
                                 Dim o = serial.Deserialize(Of List(Of Object))("[" & elem.GetAttribute("m") & "]")
                                 If Not imgurls.ContainsKey(o(0)("mid")) Then
                                     mids.Add(o(0)("mid"), o(0)("surl"))
@@ -524,7 +520,6 @@ Public Class PinterestAutoPinSchedule
     ''' through FindPopularPinImages. Its caption works as a stop flag in the same way as btnSearch.
     ''' </summary>
     Private Sub btnFindPop_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFindPop.Click
-        Dim fpp As New FindPopularPins
         Dim wb As New WebBrowserEx
         Dim pc As String
         If txtKeywords.Text.Trim.Length = 0 Then
@@ -567,7 +562,6 @@ Public Class PinterestAutoPinSchedule
     Private Sub FindPopularPinImages(ByRef wb As WebBrowserEx, ByVal account As String, ByVal keywords As String)
 
         Dim foundimages As New ArrayList
-        Dim try_imgs As Boolean = False
         Dim stopped As Boolean = False
         Dim detailsdiv As HtmlElement
         Dim tries As Integer = 0
