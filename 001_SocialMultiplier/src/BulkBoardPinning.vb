@@ -52,8 +52,8 @@ Public Class BulkBoardPinning
         ' The account list is filled only while empty, so saved settings are copied into the
         ' fields just once.
         If cboAccount.Items.Count = 0 Then
-            For Each un As String In GlobalFunctions.g_pinterest_profiles.Keys
-                cboAccount.Items.Add(un)
+            For Each account As String In GlobalFunctions.g_pinterest_profiles.Keys
+                cboAccount.Items.Add(account)
             Next
 
             ' Setting index 0 raises SelectedIndexChanged, which already loads that account's

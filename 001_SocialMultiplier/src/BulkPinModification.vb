@@ -20,13 +20,13 @@ Public Class BulkPinModification
     ''' scroll to load more. Progress goes to the status label.
     ''' </summary>
     Private Sub btnReplace_Click(sender As Object, e As EventArgs) Handles btnReplace.Click
-        Dim b_currentPinCount As Integer
-        Dim b_pin_replacment_count As Integer = 0
-        Dim b_pinTextToEditBox As HtmlElement = Nothing
+        Dim currentPinCount As Integer
+        Dim replacementCount As Integer = 0
+        Dim editBox As HtmlElement = Nothing
         Dim timeOutCounter As Integer = 0
         Dim browser As New WebBrowserEx
-        Dim b_newText As String = ""
-        Dim b_pinCount As Integer = 0
+        Dim newText As String = ""
+        Dim pinCount As Integer = 0
         browser.ScriptErrorsSuppressed = True
         browser.DownloadControlFlags = WebBrowserDownloadControlFlags.SILENT Or WebBrowserDownloadControlFlags.PRAGMA_NO_CACHE Or WebBrowserDownloadControlFlags.DOWNLOADONLY
 
@@ -64,26 +64,26 @@ Public Class BulkPinModification
                 ' stop check inside the div loop, or a pass that finds no pin, ends this loop.
                 While True
 
-                    b_currentPinCount = 0
+                    currentPinCount = 0
 
                     For Each div As HtmlElement In browser.Document.GetElementsByTagName("div")
 
                         If btnReplace.Text = "Stopping..." Then
                             btnReplace.Text = "Replace Pin Text"
-                            status.Text = "Aborted (" & b_pin_replacment_count.ToString & " replacements made)"
+                            status.Text = "Aborted (" & replacementCount.ToString & " replacements made)"
                             browser.Dispose()
                             Exit Sub
                         End If
 
                         ' Pins are recognised by an exact className of "pinWrapper".
-                        ' b_currentPinCount counts them per pass, and b_pinCount counts them
+                        ' currentPinCount counts them per pass, and pinCount counts them
                         ' across all passes for the status text.
                         If div.GetAttribute("className") Is Nothing = False AndAlso div.GetAttribute("className") = "pinWrapper" Then
 
-                            b_currentPinCount += 1
+                            currentPinCount += 1
 
-                            b_pinCount += 1
-                            status.Text = "Loading pins (" & b_pinCount.ToString & ") - " & b_pin_replacment_count.ToString & " replacements made"
+                            pinCount += 1
+                            status.Text = "Loading pins (" & pinCount.ToString & ") - " & replacementCount.ToString & " replacements made"
                             Application.DoEvents()
 
                             For Each p As HtmlElement In div.GetElementsByTagName("p")
@@ -114,41 +114,41 @@ Public Class BulkPinModification
                                             ' One spin result per pin, so each pin can get a
                                             ' different variant while its description and link
                                             ' share the same one.
-                                            b_newText = randomSpin(txtReplace.Text)
+                                            newText = randomSpin(txtReplace.Text)
 
 
                                             If cboReplaceIn.SelectedIndex = 0 Or cboReplaceIn.SelectedIndex = 2 Then
                                                 If chkCaseSensitive.Checked Then
-                                                    browser.Document.GetElementById("pinFormDescription").SetAttribute("value", browser.Document.GetElementById("pinFormDescription").GetAttribute("value").Replace(txtFind.Text, b_newText))
+                                                    browser.Document.GetElementById("pinFormDescription").SetAttribute("value", browser.Document.GetElementById("pinFormDescription").GetAttribute("value").Replace(txtFind.Text, newText))
                                                 Else
                                                     ' VB Replace with CompareMethod.Text ignores case.
                                                     ' Finding "red" in "Red red" with "blue" gives "blue
                                                     ' blue", whereas String.Replace above gives "Red
                                                     ' blue".
-                                                    browser.Document.GetElementById("pinFormDescription").SetAttribute("value", Replace(browser.Document.GetElementById("pinFormDescription").GetAttribute("value"), txtFind.Text, b_newText, , , CompareMethod.Text))
+                                                    browser.Document.GetElementById("pinFormDescription").SetAttribute("value", Replace(browser.Document.GetElementById("pinFormDescription").GetAttribute("value"), txtFind.Text, newText, , , CompareMethod.Text))
                                                 End If
                                             End If
 
                                             If cboReplaceIn.SelectedIndex = 1 Or cboReplaceIn.SelectedIndex = 2 Then
                                                 If chkCaseSensitive.Checked Then
-                                                    browser.Document.GetElementById("pinFormLink").SetAttribute("value", browser.Document.GetElementById("pinFormLink").GetAttribute("value").Replace(txtFind.Text, b_newText))
+                                                    browser.Document.GetElementById("pinFormLink").SetAttribute("value", browser.Document.GetElementById("pinFormLink").GetAttribute("value").Replace(txtFind.Text, newText))
                                                 Else
-                                                    browser.Document.GetElementById("pinFormLink").SetAttribute("value", Replace(browser.Document.GetElementById("pinFormLink").GetAttribute("value"), txtFind.Text, b_newText, , , CompareMethod.Text))
+                                                    browser.Document.GetElementById("pinFormLink").SetAttribute("value", Replace(browser.Document.GetElementById("pinFormLink").GetAttribute("value"), txtFind.Text, newText, , , CompareMethod.Text))
                                                 End If
                                             End If
 
-                                            b_pinTextToEditBox = Nothing
+                                            editBox = Nothing
                                             ' The save button is searched only inside the parent
                                             ' of the "Edit this Pin" heading. If no such heading
                                             ' exists, Exit For leaves the edit button loop and the
                                             ' pin is not saved.
-                                            For Each html1 As HtmlElement In browser.Document.GetElementsByTagName("h1")
-                                                If html1.InnerText = "Edit this Pin" Then b_pinTextToEditBox = html1.Parent : Exit For
+                                            For Each heading As HtmlElement In browser.Document.GetElementsByTagName("h1")
+                                                If heading.InnerText = "Edit this Pin" Then editBox = heading.Parent : Exit For
                                             Next
 
-                                            If b_pinTextToEditBox Is Nothing Then Exit For
+                                            If editBox Is Nothing Then Exit For
 
-                                            For Each savebutton As HtmlElement In b_pinTextToEditBox.GetElementsByTagName("button")
+                                            For Each savebutton As HtmlElement In editBox.GetElementsByTagName("button")
 
                                                 If savebutton.GetAttribute("className") Is Nothing = False AndAlso savebutton.GetAttribute("className").IndexOf("savePinButton") > -1 Then
 
@@ -167,7 +167,7 @@ Public Class BulkPinModification
                                                         End If
                                                     Loop
 
-                                                    b_pin_replacment_count += 1
+                                                    replacementCount += 1
                                                     Application.DoEvents()
 
                                                     GoTo NextPin
@@ -194,7 +194,7 @@ NextPin:
 NextPin2:
                             ' Tags the handled wrapper with a fixed id and then calls the page
                             ' function ie_removechild, which is invoked without arguments. This
-                            ' runs for every pin wrapper, matched or not, and b_pinCount would
+                            ' runs for every pin wrapper, matched or not, and pinCount would
                             ' count any wrapper still present on the next pass a second time.
                             div.SetAttribute("id", "removeThisDivNow")
                             browser.Document.InvokeScript("ie_removechild")
@@ -206,7 +206,7 @@ NextPin2:
 
                     ' Handled pins are removed from the page, so a pass without any means that
                     ' scrolling loaded no more.
-                    If b_currentPinCount = 0 Then Exit While
+                    If currentPinCount = 0 Then Exit While
 
                     'scroll down
                     browser.Document.Window.ScrollTo(0, browser.Document.Body.ScrollRectangle.Height)
@@ -218,7 +218,7 @@ NextPin2:
 
                 End While
 
-                status.Text = "Done. " & b_pin_replacment_count.ToString & " replacements made."
+                status.Text = "Done. " & replacementCount.ToString & " replacements made."
             Else
                 status.Text = "Failed to load pins!"
             End If

@@ -298,14 +298,14 @@ Module GlobalFunctions
             'Confirm if username has loaded
             Dim findusername As String = "{""data"": {""type"": ""user"", ""id"": """
             Dim findmetadata As String = "{""username"": """
-            Dim pos2 As Integer = wb.Document.Body.InnerHTML.IndexOf(findusername)
-            If pos2 > -1 Then
-                pos2 += findusername.Length
-                Dim pos3 As Integer = wb.Document.Body.InnerHTML.IndexOf(findmetadata, pos2)
-                If pos3 > -1 Then
-                    pos2 = pos3 + findmetadata.Length
-                    Dim pos4 As Integer = wb.Document.Body.InnerHTML.IndexOf(""""c, pos2)
-                    g_pusername = wb.Document.Body.InnerHTML.Substring(pos2, pos4 - pos2)
+            Dim pos As Integer = wb.Document.Body.InnerHTML.IndexOf(findusername)
+            If pos > -1 Then
+                pos += findusername.Length
+                Dim metapos As Integer = wb.Document.Body.InnerHTML.IndexOf(findmetadata, pos)
+                If metapos > -1 Then
+                    pos = metapos + findmetadata.Length
+                    Dim endpos As Integer = wb.Document.Body.InnerHTML.IndexOf(""""c, pos)
+                    g_pusername = wb.Document.Body.InnerHTML.Substring(pos, endpos - pos)
                 End If
             End If
 
@@ -392,15 +392,15 @@ Module GlobalFunctions
     'Set Proxy
     Friend Sub UseProxy(ByVal strProxy As String)
         DisableProxy()
-        Dim lifsi As New Struct_INTERNET_PROXY_INFO
-        lifsi.dwAccessType = 3
-        lifsi.proxy = Marshal.StringToHGlobalAnsi(strProxy)
-        lifsi.proxyBypass = Marshal.StringToHGlobalAnsi("local")
-        Dim intptrStruct As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(lifsi))
-        Marshal.StructureToPtr(lifsi, intptrStruct, True)
-        InternetSetOption(IntPtr.Zero, 38, intptrStruct, Marshal.SizeOf(lifsi))
-        Marshal.FreeHGlobal(lifsi.proxy)
-        Marshal.FreeHGlobal(lifsi.proxyBypass)
+        Dim proxyinfo As New Struct_INTERNET_PROXY_INFO
+        proxyinfo.dwAccessType = 3
+        proxyinfo.proxy = Marshal.StringToHGlobalAnsi(strProxy)
+        proxyinfo.proxyBypass = Marshal.StringToHGlobalAnsi("local")
+        Dim intptrStruct As IntPtr = Marshal.AllocCoTaskMem(Marshal.SizeOf(proxyinfo))
+        Marshal.StructureToPtr(proxyinfo, intptrStruct, True)
+        InternetSetOption(IntPtr.Zero, 38, intptrStruct, Marshal.SizeOf(proxyinfo))
+        Marshal.FreeHGlobal(proxyinfo.proxy)
+        Marshal.FreeHGlobal(proxyinfo.proxyBypass)
         Marshal.FreeCoTaskMem(intptrStruct)
     End Sub
 

@@ -10,7 +10,7 @@ Partial Public Class MainForm
     ''' </summary>
     Private Sub btnPinterestFind_Click(sender As Object, e As EventArgs) Handles btnPinterestFind.Click
         'find all boards matching the given keywords
-        Dim hs As New Collections.Hashtable
+        Dim seenurls As New Collections.Hashtable
 
         'make sure something is selected
         If Me.cboPinterestProfile.SelectedIndex = -1 Then MessageBox.Show("Please select a Pinterest profile first.") : Exit Sub
@@ -75,11 +75,11 @@ Partial Public Class MainForm
                                         Exit For
                                     End If
                                 Next
-                                ' hs is new on every click while the list view is never cleared
+                                ' seenurls is new on every click while the list view is never cleared
                                 ' here, so duplicate URLs are filtered only within this search,
                                 ' and a repeated search appends to the earlier rows.
-                                If newboard.boardurl <> "" AndAlso hs.ContainsKey(newboard.boardurl) = False Then
-                                    hs.Add(newboard.boardurl, True)
+                                If newboard.boardurl <> "" AndAlso seenurls.ContainsKey(newboard.boardurl) = False Then
+                                    seenurls.Add(newboard.boardurl, True)
                                     'add it to the list
                                     For Each child As HtmlElement In elem.GetElementsByTagName("span")
                                         If child.GetAttribute("className") = "boardPinCount" Then
@@ -103,7 +103,7 @@ Partial Public Class MainForm
                     Next
                     ' Scrolling to the bottom of the page makes the site load more results; after
                     ' the three-second wait the next pass rescans every div, and already-added
-                    ' URLs are skipped through hs.
+                    ' URLs are skipped through seenurls.
                     Me.wbWeb2.Document.Window.ScrollTo(0, Me.wbWeb2.Document.Body.ScrollRectangle.Height)
 
                     Wait(3)
@@ -133,8 +133,8 @@ Partial Public Class MainForm
     ''' </summary>
     Private Function FindPinterestBoards(ByRef wb As WebBrowserEx, account As String, keywords As String, Optional maxboards As Integer = 100) As ArrayList
         'perform the board search and collect the results
-        Dim hs As New Collections.Hashtable
-        Dim al As New ArrayList
+        Dim seenurls As New Collections.Hashtable
+        Dim boards As New ArrayList
         Dim newboard As PinterestBoard
         ' The keywords go through SpinFunctions.randomSpin before use, and the returned text is
         ' both searched and shown in the status messages.
@@ -173,8 +173,8 @@ Partial Public Class MainForm
                                     Exit For
                                 End If
                             Next
-                            If newboard.boardurl <> "" AndAlso hs.ContainsKey(newboard.boardurl) = False Then
-                                hs.Add(newboard.boardurl, True)
+                            If newboard.boardurl <> "" AndAlso seenurls.ContainsKey(newboard.boardurl) = False Then
+                                seenurls.Add(newboard.boardurl, True)
                                 'add it to the list
                                 For Each e As HtmlElement In elem.GetElementsByTagName("span")
                                     If e.GetAttribute("className") = "boardPinCount" Then
@@ -199,14 +199,14 @@ Partial Public Class MainForm
                                     End If
                                 Next
                                 ' Boards are collected in page order, and each URL appears only
-                                ' once because of the hs check above.
-                                al.Add(newboard)
+                                ' once because of the seenurls check above.
+                                boards.Add(newboard)
                             End If
                         End If
                     End If
                 Next
 
-                Me.ShowStatus("(" & account & ") Finding Pinterest boards for [" & keywords & "] (" & al.Count & " found)", False)
+                Me.ShowStatus("(" & account & ") Finding Pinterest boards for [" & keywords & "] (" & boards.Count & " found)", False)
                 Application.DoEvents()
                 wb.Document.Window.ScrollTo(0, wb.Document.Body.ScrollRectangle.Height)
                 Wait(3)
@@ -214,15 +214,15 @@ Partial Public Class MainForm
                 ' limit of 60 allows at most 21 passes: after the 21st pass loopcount is 63.
                 loopcount += 3
                 ' The search stops on the first pass that finds nothing new, on reaching maxboards
-                ' (100 by default), or on the pass limit; al can exceed maxboards because a whole
+                ' (100 by default), or on the pass limit; boards can exceed maxboards because a whole
                 ' pass is added before this test.
-                If found = al.Count Or al.Count >= maxboards Or loopcount > 60 Then Exit Do
-                found = al.Count
+                If found = boards.Count Or boards.Count >= maxboards Or loopcount > 60 Then Exit Do
+                found = boards.Count
 
             Loop
         End If
 
-        Return al
+        Return boards
     End Function
 
     ''' <summary>
@@ -233,13 +233,13 @@ Partial Public Class MainForm
         'follow the followers of the selected boards
         Dim schedule As New PinterestSchedule
         Dim pinboard As PinterestBoard
-        Dim flag As Boolean
+        Dim cancelled As Boolean
         If Me.btnPinterestFollow.Text = "Stop Following" Then
             Me.btnPinterestFollow.Text = "Stopping..."
             Exit Sub
         Else
             Me.btnPinterestFollow.Text = "Stop Following"
-            Dim result As Integer
+            Dim followed As Integer
             If lvwPinterestBoards.SelectedItems.Count > 0 Then
                 Me.status.Text = "Finding new users to follow [this can take a while]..."
                 Application.DoEvents()
@@ -258,11 +258,11 @@ Partial Public Class MainForm
                         ' The follow limit is set to 300 per board here and does not read
                         ' numPinterestMaxFollows.
                         schedule.follows = 300
-                        ' The browser, schedule, board, result, flag and the list row itself are
+                        ' The browser, schedule, board, followed, cancelled and the list row itself are
                         ' handed to FollowBoardFollowers, so that routine can report back on the
                         ' same row that was selected.
-                        Me.FollowBoardFollowers(Me.wbWeb2, schedule, pinboard, result, flag, item)
-                        If flag Then Exit For
+                        Me.FollowBoardFollowers(Me.wbWeb2, schedule, pinboard, followed, cancelled, item)
+                        If cancelled Then Exit For
                     Else
                         Me.status.Text = "Failed to login to Pinterest!"
                     End If

@@ -34,9 +34,9 @@ Partial Public Class MainForm
     End Sub
 
     Friend Sub ManualUnfollow(ByVal account As String)
-        Dim lngMaxFollowers As String
+        Dim strMaxUnfollows As String
 
-        lngMaxFollowers = InputBox("Maximum number of users to unfollow?", "Max Unfollows", "500")
+        strMaxUnfollows = InputBox("Maximum number of users to unfollow?", "Max Unfollows", "500")
 
         Dim browser As WebBrowser
         wbWeb2.BringToFront()
@@ -44,15 +44,15 @@ Partial Public Class MainForm
 
         browser.ScriptErrorsSuppressed = True
 
-        If (IsNumeric(lngMaxFollowers.Trim)) Then
-            Dim intMaxFollowers As Integer = CInt(lngMaxFollowers)
-            If (intMaxFollowers > 500) Then
+        If (IsNumeric(strMaxUnfollows.Trim)) Then
+            Dim intMaxUnfollows As Integer = CInt(strMaxUnfollows)
+            If (intMaxUnfollows > 500) Then
                 ShowError("Pinterest will only allow you to unfollow 500 people per hour.", Nothing)
             Else
                 If (LoginToPinterest(browser, account)) Then
-                    Dim hash_following As Hashtable = GetFollowerList(browser, account)
-                    If (hash_following.Count > 0) Then
-                        UnfollowNonReciprocatingFollows(browser, account, hash_following, intMaxFollowers, 24)
+                    Dim hash_followers As Hashtable = GetFollowerList(browser, account)
+                    If (hash_followers.Count > 0) Then
+                        UnfollowNonReciprocatingFollows(browser, account, hash_followers, intMaxUnfollows, 24)
                     End If
                 Else
                     status.Text = "Failed to login to Pinterest!"
@@ -453,7 +453,7 @@ Partial Public Class MainForm
     End Sub
 
     Private Sub SaveErrorInfo(ByVal desc As String, ByVal ex As Exception)
-        Dim fthr As New BinaryFormatter
+        Dim formatter As New BinaryFormatter
         Dim fs As FileStream
         Dim hash_errors As New Hashtable
         Dim arr_errors As New ArrayList
@@ -465,7 +465,7 @@ Partial Public Class MainForm
             End If
             If (File.Exists(Application.LocalUserAppDataPath & "\error_log.dat")) Then
                 fs = New FileStream(Application.LocalUserAppDataPath & "\error_log.dat", FileMode.Open)
-                hash_errors = fthr.Deserialize(fs)
+                hash_errors = formatter.Deserialize(fs)
                 fs.Close()
             End If
             If (hash_errors.ContainsKey(desc)) Then
@@ -482,7 +482,7 @@ Partial Public Class MainForm
                 hash_errors.Add(desc, arr_errors)
             End If
             fs = New FileStream(Application.LocalUserAppDataPath & "\error_log.dat", FileMode.Create)
-            fthr.Serialize(fs, hash_errors)
+            formatter.Serialize(fs, hash_errors)
             fs.Close()
             Dim server As New EasyHttp
             server.Send("http://support.example/sm/error_log.php", "ex=" & HttpUtility.UrlEncode(ex.ToString), EasyHttp.HTTPMethod.HTTP_POST, "")

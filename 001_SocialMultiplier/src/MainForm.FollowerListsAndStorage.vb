@@ -137,7 +137,7 @@ startagain:
 
         Dim removed As New Hashtable
 
-        Dim loop_counter As Integer = 0
+        Dim lastcount As Integer = 0
 
         Dim i As Integer = 0
 
@@ -152,7 +152,7 @@ startagain:
 
         Dim found_count As Integer = 0
 
-        Dim xloopcount As Integer = 0
+        Dim stalledpasses As Integer = 0
 
         ShowStatus("(" & account & ") Unfollowing non-reciprocating follows...", False)
         Application.DoEvents()
@@ -174,9 +174,9 @@ startagain:
                 End If
             Next
 
-            ' loop_counter starts at 0, so a first pass that finds no follows at all counts as a
+            ' lastcount starts at 0, so a first pass that finds no follows at all counts as a
             ' stall.
-            loop_counter = 0
+            lastcount = 0
             ' i is never changed, so this loop ends only through its Exit Do
             ' statements.
             Do While i < 2
@@ -287,21 +287,21 @@ startagain:
                 Wait(3)
                 ConserveMemory()
 
-                ' loop_counter holds the list size after the previous pass. Equal sizes mean the
+                ' lastcount holds the list size after the previous pass. Equal sizes mean the
                 ' last scroll added no new follows.
-                If loop_counter = list.Count Or removed.Count >= maxunfollows Then
+                If lastcount = list.Count Or removed.Count >= maxunfollows Then
                     If removed.Count >= maxunfollows Then
                         Exit Do
                     End If
-                    ' Trace: stalled passes raise xloopcount to 1, 2 and 3, and the fourth stall
+                    ' Stalled passes raise stalledpasses to 1, 2 and 3, and the fourth stall
                     ' in a row exits. Any pass that finds new follows resets the count to 0.
-                    If loop_counter = list.Count And xloopcount = 3 Then
+                    If lastcount = list.Count And stalledpasses = 3 Then
                         Exit Do
                     End If
-                    xloopcount += 1
+                    stalledpasses += 1
                 Else
-                    loop_counter = list.Count
-                    xloopcount = 0
+                    lastcount = list.Count
+                    stalledpasses = 0
                 End If
 
             Loop
@@ -394,7 +394,7 @@ startagain:
                 fs.Close()
             End If
             current_tries += 1
-            ' Trace: failures 1 to 4 wait three seconds and call LoadSettings again. The fifth
+            ' Failures 1 to 4 wait three seconds and call LoadSettings again. The fifth
             ' failure resets the counter and shows the error.
             If current_tries < 5 Then
                 Wait(3)
@@ -485,7 +485,7 @@ startagain:
         Dim binary As New BinaryFormatter
         Dim fs As FileStream
         Dim lvi As ListViewItem
-        Dim ss As String
+        Dim description As String
         Dim pinterest_schedule As PinterestSchedule
 
         Try
@@ -500,24 +500,24 @@ startagain:
                     lvi.SubItems.Add(pinterest_schedule.keywords)
                     lvi.SubItems.Add(pinterest_schedule.follows)
 
-                    ss = "Every " & pinterest_schedule.intervalvalue & " "
+                    description = "Every " & pinterest_schedule.intervalvalue & " "
                     ' intervaltype 0 gives "Every 4 Hours". Type 1 adds the hour on a 12-hour
                     ' clock: intervalvalue 2 with intervalhour 15 gives "Every 2 Days @ 3 p.m.",
                     ' and with intervalhour 9 gives "Every 2 Days @ 9 a.m.". Other types leave
                     ' only "Every n ".
                     Select Case pinterest_schedule.intervaltype
                         Case 0
-                            ss &= "Hours"
+                            description &= "Hours"
                         Case 1
-                            ss &= "Days "
+                            description &= "Days "
                             If pinterest_schedule.intervalhour >= 12 Then
-                                ss &= "@ " & If(pinterest_schedule.intervalhour = 12, 12, pinterest_schedule.intervalhour - 12) & " p.m."
+                                description &= "@ " & If(pinterest_schedule.intervalhour = 12, 12, pinterest_schedule.intervalhour - 12) & " p.m."
                             Else
-                                ss &= "@ " & If(pinterest_schedule.intervalhour = 0, 12, pinterest_schedule.intervalhour) & " a.m."
+                                description &= "@ " & If(pinterest_schedule.intervalhour = 0, 12, pinterest_schedule.intervalhour) & " a.m."
                             End If
 
                     End Select
-                    lvi.SubItems.Add(ss)
+                    lvi.SubItems.Add(description)
                     ' Dates before the cutoff, including an unset Date, are shown as "-".
                     If pinterest_schedule.lastrunat >= #1/1/2015# Then
                         lvi.SubItems.Add(pinterest_schedule.lastrunat.ToString)

@@ -13,9 +13,9 @@ Partial Public Class MainForm
     Private Function FollowBoardFollowers(ByRef wb As Object, schedule As GlobalFunctions.PinterestSchedule, board As GlobalFunctions.PinterestBoard, totalfollows As Integer, ByRef cancelled As Boolean, Optional ByVal lvi As ListViewItem = Nothing) As Integer
         Dim account As String
         Dim limitreached As Boolean = False
-        Dim limitedcount As Integer = 0
-        Dim hourlyfollows As Integer = 0
-        Dim foffset As Integer = 0
+        Dim hourcount As Integer = 0
+        Dim counthour As Integer = 0
+        Dim countday As Integer = 0
         ' Names already handled in this call, keyed by display name, so rescans after "load more"
         ' skip users that were already processed.
         Dim followsused As Hashtable = New Hashtable
@@ -30,7 +30,7 @@ Partial Public Class MainForm
         Dim lasthourmatch As String = "lasthour_" & account.ToLower.Trim
         Dim lasthourcountmatch As String = "lasthourcount_" & account.ToLower.Trim
         Dim followingcount As Integer = 0
-        Dim maxfollowers As Integer = 0
+        Dim seenfollowers As Integer = 0
 
         ' Start of the current page visit, used later for the 60 and 180 second give-up timeouts.
         Dim timeAtPage As DateTime = Now()
@@ -39,7 +39,7 @@ Partial Public Class MainForm
         ' the board from the top.
         Do
             If NavigateTo(schedule.account, wb, board.boardurl, 20, False, False) Then
-                ' Read before clicking the follower list; later compared with maxfollowers to
+                ' Read before clicking the follower list; later compared with seenfollowers to
                 ' decide whether more users remain to load.
                 board.followers = GetBoardFollowerCount(wb)
 
@@ -116,31 +116,31 @@ Partial Public Class MainForm
                                     ' for every user card, so the count also rolls over mid-run.
                                     If Not g_settings.ContainsKey(lastdatematch) Then
                                         'First time this account is being used. Set date to today
-                                        limitedcount = 0
-                                        hourlyfollows = Now.Hour
-                                        foffset = Now.DayOfYear
+                                        hourcount = 0
+                                        counthour = Now.Hour
+                                        countday = Now.DayOfYear
                                     Else
                                         If g_settings.Item(lastdatematch) <> Now.DayOfYear Then
                                             'The date value differs from when this user was last loaded. Reset values
-                                            limitedcount = 0
-                                            hourlyfollows = Now.Hour
-                                            foffset = Now.DayOfYear
+                                            hourcount = 0
+                                            counthour = Now.Hour
+                                            countday = Now.DayOfYear
                                         Else
                                             If Not g_settings.ContainsKey(lasthourmatch) Then
-                                                limitedcount = 0
-                                                hourlyfollows = Now.Hour
-                                                foffset = Now.DayOfYear
+                                                hourcount = 0
+                                                counthour = Now.Hour
+                                                countday = Now.DayOfYear
                                             Else
                                                 'same day, get the last value for the hour count
                                                 If g_settings.Item(lasthourmatch) <> Now.Hour Then
-                                                    limitedcount = 0
-                                                    hourlyfollows = Now.Hour
-                                                    foffset = Now.DayOfYear
+                                                    hourcount = 0
+                                                    counthour = Now.Hour
+                                                    countday = Now.DayOfYear
                                                 Else
                                                     'Same hour, get the last value for the totals
-                                                    hourlyfollows = g_settings.Item(lasthourmatch)
-                                                    limitedcount = g_settings.Item(lasthourcountmatch)
-                                                    foffset = g_settings.Item(lastdatematch)
+                                                    counthour = g_settings.Item(lasthourmatch)
+                                                    hourcount = g_settings.Item(lasthourcountmatch)
+                                                    countday = g_settings.Item(lastdatematch)
                                                 End If
                                             End If
                                         End If
@@ -150,28 +150,28 @@ Partial Public Class MainForm
                                     ' Writes the day, hour and count back, so the next card or a
                                     ' later run sees the same window.
                                     If g_settings.ContainsKey(lastdatematch) Then
-                                        g_settings.Item(lastdatematch) = foffset
+                                        g_settings.Item(lastdatematch) = countday
                                     Else
-                                        g_settings.Add(lastdatematch, foffset)
+                                        g_settings.Add(lastdatematch, countday)
                                     End If
 
                                     If g_settings.ContainsKey(lasthourmatch) Then
-                                        g_settings.Item(lasthourmatch) = hourlyfollows
+                                        g_settings.Item(lasthourmatch) = counthour
                                     Else
-                                        g_settings.Add(lasthourmatch, hourlyfollows)
+                                        g_settings.Add(lasthourmatch, counthour)
                                     End If
 
                                     If g_settings.ContainsKey(lasthourcountmatch) Then
-                                        g_settings.Item(lasthourcountmatch) = limitedcount
+                                        g_settings.Item(lasthourcountmatch) = hourcount
                                     Else
-                                        g_settings.Add(lasthourcountmatch, limitedcount)
+                                        g_settings.Add(lasthourcountmatch, hourcount)
                                     End If
 
                                     g_settings.Item(lasthourmatch) = Now.Hour
                                     SaveSettings()
 
                                     'Check if max follows for account have been reached
-                                    If limitedcount >= g_settings.Item("PinterestMaxFollows") Then
+                                    If hourcount >= g_settings.Item("PinterestMaxFollows") Then
                                         ShowStatus("(" & account & ") " & "Max follows reached for this hour [" & g_settings.Item("PinterestMaxFollows") & "]", False)
                                         Me.btnPinterestFollow.Text = "Follow Board Followers"
                                         cancelled = True
@@ -182,7 +182,7 @@ Partial Public Class MainForm
 
                                     'Check for turing test
                                     If wb.Document.Body.InnerHTML.IndexOf("We've had to block actions (following) from your area because of suspicious activity.") > -1 OrElse wb.Document.Body.InnerHTML.IndexOf("You've hit a block (following) we have in place to combat spam.") > -1 Then
-                                        ShowStatus("(" & account & ") " & "Pinterest has blocked following from your IP (usually temporary) [" & limitedcount.ToString & " follows]", False)
+                                        ShowStatus("(" & account & ") " & "Pinterest has blocked following from your IP (usually temporary) [" & hourcount.ToString & " follows]", False)
                                         Me.btnPinterestFollow.Text = "Follow Board Followers"
                                         Wait(5)
                                         cancelled = True
@@ -192,7 +192,7 @@ Partial Public Class MainForm
                                     ' A separate message meaning the account needs more followers
                                     ' before it may follow more; this also ends the run.
                                     If wb.Document.Body.InnerHTML.IndexOf("You've reached your following limit.") > -1 Then
-                                        ShowStatus("(" & account & ") " & "Pinterest has blocked you from following until you have more followers [" & limitedcount.ToString & " follows]", False)
+                                        ShowStatus("(" & account & ") " & "Pinterest has blocked you from following until you have more followers [" & hourcount.ToString & " follows]", False)
                                         Me.btnPinterestFollow.Text = "Follow Board Followers"
                                         Wait(5)
                                         cancelled = True
@@ -222,24 +222,24 @@ Partial Public Class MainForm
                                         ' missing or already shows another state.
                                         If username.Length > 0 AndAlso (Not followsused.ContainsKey(username)) Then
                                             followsused.Add(username, True)
-                                            maxfollowers = maxfollowers + 1
+                                            seenfollowers = seenfollowers + 1
                                             For Each hel As System.Windows.Forms.HtmlElement In htmlel.GetElementsByTagName("button")
                                                 ' Only a button showing exactly "Follow" is clicked,
                                                 ' so users who are already followed, whose button
                                                 ' text differs, are left alone.
                                                 If hel.GetAttribute("className").IndexOf("UserFollowButton") > -1 And (hel.InnerText.Trim = "Follow") Then
                                                     hel.InvokeMember("click")
-                                                    limitedcount = limitedcount + 1
+                                                    hourcount = hourcount + 1
                                                     followingcount = followingcount + 1
                                                     totalfollows = totalfollows + 1
 
                                                     ' The hourly count is saved after every click, so a
                                                     ' crash or cancel keeps the cap accurate across
                                                     ' runs.
-                                                    g_settings.Item(lasthourcountmatch) = limitedcount
+                                                    g_settings.Item(lasthourcountmatch) = hourcount
                                                     SaveSettings()
 
-                                                    ShowStatus("(" & account & ") " & "Following " & username & " [" & limitedcount & " this hour] ...", False)
+                                                    ShowStatus("(" & account & ") " & "Following " & username & " [" & hourcount & " this hour] ...", False)
 
                                                     ' One-second pause between follow clicks.
                                                     Wait(1)
@@ -273,7 +273,7 @@ Partial Public Class MainForm
                             limitreached = True
                             ' A board follower count of 0 (meta tag missing) skips loading more,
                             ' and the loop ends after one scan.
-                            If board.followers > 0 AndAlso maxfollowers < board.followers Then
+                            If board.followers > 0 AndAlso seenfollowers < board.followers Then
                                 For Each hel As System.Windows.Forms.HtmlElement In wb.Document.Body.GetElementsByTagName("button")
                                     If hel.GetAttribute("className").IndexOf("moreItems") > -1 Then
                                         hel.InvokeMember("click")
@@ -286,7 +286,7 @@ Partial Public Class MainForm
                                 ' Gives up after 60 seconds if no user cards were ever seen, or
                                 ' after 180 seconds if cards were seen but none were followed. The
                                 ' timeouts only apply while more followers appear to remain.
-                                If maxfollowers = 0 AndAlso Now.Subtract(timeAtPage).TotalSeconds >= 60 Then
+                                If seenfollowers = 0 AndAlso Now.Subtract(timeAtPage).TotalSeconds >= 60 Then
                                     limitreached = True
                                 ElseIf followingcount = 0 And Date.Now.Subtract(timeAtPage).TotalSeconds > 180 Then
                                     limitreached = True
@@ -382,7 +382,7 @@ restartfollow:
     Friend Function GetFollowerList(ByRef wb As Object, ByVal account As String) As Hashtable
         Dim followers As Integer = 0
         Dim userlist As Hashtable = New Hashtable
-        Dim foundfcount As Integer = 0
+        Dim cardcount As Integer = 0
         Dim foundprofiles As Integer = 0
 
         ShowStatus("(" & account & ") " & "Getting list of followers ...", False)
@@ -402,7 +402,7 @@ restartfollow:
                 ' foundprofiles stays 0, so this loop ends only through the Exit Do below: enough
                 ' grid items, or 60 minutes.
                 Do Until foundprofiles > 0
-                    foundfcount = 0
+                    cardcount = 0
                     ' Counts rendered follower cards by divs whose class contains "gridItem". The
                     ' count is recomputed from zero on every pass.
                     For Each hel As System.Windows.Forms.HtmlElement In wb.document.getElementsbytagname("div")
@@ -417,10 +417,10 @@ restartfollow:
                         End If
                         Application.DoEvents()
                         If hel.GetAttribute("className").IndexOf("gridItem") > -1 Then
-                            foundfcount = foundfcount + 1
+                            cardcount = cardcount + 1
                         End If
                     Next
-                    ShowStatus("(" & account & ") " & "Getting list of followers ... [" & foundfcount & " followers found]", False)
+                    ShowStatus("(" & account & ") " & "Getting list of followers ... [" & cardcount & " followers found]", False)
 
                     timeAtPage = Now()
                     ' Keeps scrolling to the bottom for about three seconds so the page loads the
@@ -432,18 +432,18 @@ restartfollow:
                     GlobalFunctions.ConserveMemory()
                     ' Accepts 99% of the advertised count. For example, 200 followers needs 198
                     ' cards. A count of 0 (meta tag missing) passes on the first scan.
-                    If foundfcount >= followers * 0.99 Or Now.Subtract(startTime).TotalMinutes > 60 Then
+                    If cardcount >= followers * 0.99 Or Now.Subtract(startTime).TotalMinutes > 60 Then
                         Exit Do
                     End If
                 Loop
 
                 'Collect names
-                If foundfcount >= followers * 0.99 Then
+                If cardcount >= followers * 0.99 Then
                     For Each hel As HtmlElement In wb.Document.Body.GetElementsByTagName("a")
                         If hel.GetAttribute("className") = "userWrapper" Then
-                            Dim tuser As String = hel.GetAttribute("href").Replace("https://www.pinterest.com/", "").Replace("/", "").Trim
-                            If (Not userlist.ContainsKey(tuser)) Then
-                                userlist.Add(tuser, True)
+                            Dim username As String = hel.GetAttribute("href").Replace("https://www.pinterest.com/", "").Replace("/", "").Trim
+                            If (Not userlist.ContainsKey(username)) Then
+                                userlist.Add(username, True)
                             End If
                         End If
                     Next

@@ -32,8 +32,8 @@ Public Class PinterestAutoPinSchedule
     ''' Meant to run before the dialog is shown. It fills cboAccount, so the Load handler sees a
     ''' non-empty list and does not refill it or reset the selection.
     ''' </summary>
-    Friend Sub LoadAutoPinData(ByVal uautopin As PinterestAutoPinData)
-        AutoPin = uautopin
+    Friend Sub LoadAutoPinData(ByVal autopindata As PinterestAutoPinData)
+        AutoPin = autopindata
 
         cboAccount.Items.Clear()
 
@@ -45,7 +45,7 @@ Public Class PinterestAutoPinSchedule
         ' Selects the saved account by matching text. If that profile no longer exists,
         ' SelectedIndex stays -1 and Save will ask for an account.
         For a As Integer = 0 To cboAccount.Items.Count - 1
-            If cboAccount.Items(a) = uautopin.account Then
+            If cboAccount.Items(a) = autopindata.account Then
                 cboAccount.SelectedIndex = a
                 Exit For
             End If
@@ -62,63 +62,63 @@ Public Class PinterestAutoPinSchedule
             imgList.Images.Add(img)
         Next
 
-        m_imported = uautopin.imported
+        m_imported = autopindata.imported
 
         lvwImages.Items.Clear()
         Dim lvi As ListViewItem
-        For Each lvi In uautopin.lvis
+        For Each lvi In autopindata.lvis
             lvwImages.Items.Add(lvi)
         Next
 
         lblImageCount.Text = lvwImages.Items.Count & " Images Found"
 
-        txtBoard.Text = uautopin.board
+        txtBoard.Text = autopindata.board
 
         ' Each URL is followed by CRLF so it becomes one line of the text box. The trailing empty
         ' line this leaves is removed by the Trim in btnSave_Click.
         Dim urls As String = ""
         Dim url As String
-        For Each url In uautopin.urls
+        For Each url In autopindata.urls
             urls &= url & vbCrLf
         Next
         txtURLs.Text = urls
 
-        chkOriginalURL.Checked = uautopin.originalurls
+        chkOriginalURL.Checked = autopindata.originalurls
 
         Dim pds As String = ""
         Dim pd As String
 
-        For Each pd In uautopin.descriptions
+        For Each pd In autopindata.descriptions
             pds &= pd & vbCrLf
         Next
         txtDescriptions.Text = pds
 
-        chkPageSnippet.Checked = uautopin.pagesnippet
+        chkPageSnippet.Checked = autopindata.pagesnippet
         ' Setting Checked above already fires chkPageSnippet_CheckedChanged, which makes the same
         ' Enabled changes. When the flag is False, the designer defaults (descriptions enabled,
         ' read-more disabled) stay in place.
-        If uautopin.pagesnippet Then
+        If autopindata.pagesnippet Then
             txtDescriptions.Enabled = False
             txtReadMore.Enabled = True
         End If
 
-        chkSkipFirst.Checked = uautopin.skipfirstparagraph
+        chkSkipFirst.Checked = autopindata.skipfirstparagraph
         ' The fallback matches the designer's default text. [TARGET_URL] is kept literally here
         ' for whatever later fills it in.
-        If Not uautopin.readmoretext Is Nothing Then
-            txtReadMore.Text = uautopin.readmoretext
+        If Not autopindata.readmoretext Is Nothing Then
+            txtReadMore.Text = autopindata.readmoretext
         Else
             txtReadMore.Text = "FULL ARTICLE @ [TARGET_URL]"
         End If
-        chkRemove.Checked = uautopin.removepinned
-        chkNoTitles.Checked = uautopin.notitle
+        chkRemove.Checked = autopindata.removepinned
+        chkNoTitles.Checked = autopindata.notitle
 
 
         ' NumericUpDown throws if the value lies outside Minimum..Maximum, which is 1..1440 here
         ' and 1..100 (the default Maximum) for numDescFrequency. A stored value of 1 or 2 also
         ' triggers the rate warning in numFrequency_ValueChanged.
-        numFrequency.Value = uautopin.frequency
-        numDescFrequency.Value = uautopin.descfrequency
+        numFrequency.Value = autopindata.frequency
+        numDescFrequency.Value = autopindata.descfrequency
     End Sub
 
     ''' <summary>
@@ -129,12 +129,12 @@ Public Class PinterestAutoPinSchedule
     Private Sub btnSearch_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSearch.Click
         Dim wb As New WebBrowser
         Dim imgurls As New Hashtable
-        Dim mids As New Hashtable
+        Dim pageurls As New Hashtable
         Dim titles As New Hashtable
-        Dim serial As New Web.Script.Serialization.JavaScriptSerializer
-        Dim m, s, endpos As Integer
-        Dim href, url, pc, trackui As String
-        trackui = ""
+        Dim serializer As New Web.Script.Serialization.JavaScriptSerializer
+        Dim lastcount, s, endpos As Integer
+        Dim href, keyword, searchurl, filters As String
+        filters = ""
         ' Because the loop below calls Application.DoEvents, a second click re-enters this
         ' handler. It only switches the caption to "Stopping", which the running loop checks after
         ' each image and each round.
@@ -151,24 +151,24 @@ Public Class PinterestAutoPinSchedule
             wb.Dispose()
             Exit Sub
         End If
-        For Each url In txtKeywords.Lines
-            status.Text = "(" & url & ") Searching for images..."
+        For Each keyword In txtKeywords.Lines
+            status.Text = "(" & keyword & ") Searching for images..."
             Application.DoEvents()
-            url = url.Trim
-            If url.Length = 0 Then Continue For
+            keyword = keyword.Trim
+            If keyword.Length = 0 Then Continue For
             ' Adds the tall-aspect filter to the qft query parameter. The Creative Commons branch
             ' appends a license filter to the same parameter.
             If chkTallImages.Checked Then
-                trackui = "+filterui:aspect-tall"
+                filters = "+filterui:aspect-tall"
             End If
             If chkCreativeCommons.Checked Then
-                pc = "http://www.bing.com/images/search?&q=" & HttpUtility.UrlEncode(url) & "&qft=" & trackui & "+filterui:license-L2_L3_L4_L5_L6_L7&FORM=R5IR39"
+                searchurl = "http://www.bing.com/images/search?&q=" & HttpUtility.UrlEncode(keyword) & "&qft=" & filters & "+filterui:license-L2_L3_L4_L5_L6_L7&FORM=R5IR39"
             Else
-                pc = "http://www.bing.com/images/search?q=" & HttpUtility.UrlEncode(url) & "&qft=" & trackui & "&qs=n&form=QBILPG&pq=diamond+ring&sc=8-8&sp=-1&sk="
+                searchurl = "http://www.bing.com/images/search?q=" & HttpUtility.UrlEncode(keyword) & "&qft=" & filters & "&qs=n&form=QBILPG&pq=diamond+ring&sc=8-8&sp=-1&sk="
             End If
             ' Result pages are scanned only when NavigateTo reports success; otherwise an error is
             ' shown and the next keyword is tried.
-            If NavigateTo(cboAccount.Text, wb, pc, 20, False, False) Then
+            If NavigateTo(cboAccount.Text, wb, searchurl, 20, False, False) Then
                 Dim tries As Integer = 0
                 ' tries counts consecutive rounds that add no new image. Two such rounds in a row
                 ' end the current keyword.
@@ -182,9 +182,9 @@ Public Class PinterestAutoPinSchedule
                         If Not elem.GetAttribute("href") Is Nothing AndAlso elem.GetAttribute("href").IndexOf("/images/search?") > -1 Then
                             If Not elem.GetAttribute("m") Is Nothing AndAlso elem.GetAttribute("m").Length > 0 Then
                                 'Find URL and full size image
-                                Dim o = serial.Deserialize(Of List(Of Object))("[" & elem.GetAttribute("m") & "]")
+                                Dim o = serializer.Deserialize(Of List(Of Object))("[" & elem.GetAttribute("m") & "]")
                                 If Not imgurls.ContainsKey(o(0)("mid")) Then
-                                    mids.Add(o(0)("mid"), o(0)("surl"))
+                                    pageurls.Add(o(0)("mid"), o(0)("surl"))
                                     imgurls.Add(o(0)("mid"), o(0)("imgurl"))
                                     titles.Add(o(0)("mid"), elem.GetAttribute("t1"))
                                 End If
@@ -229,7 +229,7 @@ Public Class PinterestAutoPinSchedule
                                         Dim lvi As ListViewItem = lvwImages.Items.Add("")
                                         lvi.Text = titles(href)
                                         lvi.SubItems.Add(imgurls(href))
-                                        lvi.SubItems.Add(mids(href))
+                                        lvi.SubItems.Add(pageurls(href))
                                         lvi.ImageIndex = imgList.Images.Count - 1
                                         lblImageCount.Text = lvwImages.Items.Count & " Images Found"
                                     End If
@@ -239,10 +239,10 @@ Public Class PinterestAutoPinSchedule
                             End If
                         End If
                     Next
-                    ' m holds m_images.Count at the end of the previous round, starting at 0. It
+                    ' lastcount holds m_images.Count at the end of the previous round, starting at 0. It
                     ' is not reset between keywords, so a round counts as productive only if it
                     ' added images since the last check.
-                    If m = m_images.Count Then
+                    If lastcount = m_images.Count Then
                         'Haven't found any new images this round. Click the "See More" button
                         For Each elem In wb.Document.GetElementsByTagName("a")
                             If elem.GetAttribute("className") = "btn_seemore" Then
@@ -251,7 +251,7 @@ Public Class PinterestAutoPinSchedule
                         Next
                         tries += 1
                     Else
-                        m = m_images.Count
+                        lastcount = m_images.Count
                         tries = 0
                     End If
                     ' Scrolling to the bottom and waiting makes the results page load more
@@ -508,11 +508,11 @@ Public Class PinterestAutoPinSchedule
     ''' OK.
     ''' </summary>
     Private Sub btnCrawlSite_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCrawlSite.Click
-        Dim crwl As New CrawlSite
-        If crwl.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            txtURLs.Text = crwl.txtURLs.Text
+        Dim crawler As New CrawlSite
+        If crawler.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            txtURLs.Text = crawler.txtURLs.Text
         End If
-        crwl.Close()
+        crawler.Close()
     End Sub
 
     ''' <summary>
@@ -521,7 +521,7 @@ Public Class PinterestAutoPinSchedule
     ''' </summary>
     Private Sub btnFindPop_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFindPop.Click
         Dim wb As New WebBrowserEx
-        Dim pc As String
+        Dim keyword As String
         If txtKeywords.Text.Trim.Length = 0 Then
             ShowError("You must provide the search keywords.", Nothing)
             Exit Sub
@@ -537,12 +537,12 @@ Public Class PinterestAutoPinSchedule
         wb.DownloadControlFlags = WebBrowserDownloadControlFlags.SILENT Or WebBrowserDownloadControlFlags.PRAGMA_NO_CACHE
         status.Text = "(" & cboAccount.Text & ") Logging into Pinterest..."
         If LoginToPinterest(wb, cboAccount.Text) Then
-            For Each pc In txtKeywords.Lines
-                status.Text = "(" & pc & ") Searching for images..."
+            For Each keyword In txtKeywords.Lines
+                status.Text = "(" & keyword & ") Searching for images..."
                 Application.DoEvents()
-                pc = pc.Trim
-                If pc.Length = 0 Then Continue For
-                FindPopularPinImages(wb, cboAccount.Text, pc)
+                keyword = keyword.Trim
+                If keyword.Length = 0 Then Continue For
+                FindPopularPinImages(wb, cboAccount.Text, keyword)
                 If btnFindPop.Text = "Stopping" Then
                     status.Text = "Aborted."
                     Exit For
@@ -564,10 +564,10 @@ Public Class PinterestAutoPinSchedule
         Dim foundimages As New ArrayList
         Dim stopped As Boolean = False
         Dim detailsdiv As HtmlElement
-        Dim tries As Integer = 0
+        Dim found As Integer = 0
         If NavigateTo(account, wb, "https://www.pinterest.com/search/pins/?q=" & HttpUtility.UrlEncode(keywords), 30, False, True) Then
             While Not stopped
-                tries = 0
+                found = 0
                 For Each detailsdiv In wb.Document.GetElementsByTagName("div")
                     If Not detailsdiv.GetAttribute("className") Is Nothing AndAlso detailsdiv.GetAttribute("className").Contains("pinWrapper") Then
 
@@ -600,13 +600,13 @@ Public Class PinterestAutoPinSchedule
                         Dim script As HtmlElement = wb.Document.CreateElement("script")
                         script.InnerText = "var el=document.getElementById('pleaseremoveme');el.parentNode.removeChild(el);"
                         wb.Document.Body.AppendChild(script)
-                        tries += 1
+                        found += 1
                     End If
                 Next
 
-                ' tries counts the pins added in the current pass and is reset at the start of
+                ' found counts the pins added in the current pass and is reset at the start of
                 ' each pass. Zero means scrolling loaded nothing new.
-                If tries = 0 Then Exit While
+                If found = 0 Then Exit While
                 wb.Document.Window.ScrollTo(0, wb.Document.Body.ScrollRectangle.Height)
                 Wait(3)
             End While

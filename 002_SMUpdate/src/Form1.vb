@@ -11,32 +11,32 @@ Public Class Form1
         Try
             Dim dataBuffer As Byte() = New Byte(4096) {}
 
-            Dim cli As New WebClient
-            Dim strURL As String = cli.DownloadString("http://updates.example/tool_location.php?tool=smu")
+            Dim client As New WebClient
+            Dim strURL As String = client.DownloadString("http://updates.example/tool_location.php?tool=smu")
             Application.DoEvents()
-            Dim hwrq As HttpWebRequest = HttpWebRequest.Create(strURL)
-            Dim hrwrs As HttpWebResponse = hwrq.GetResponse
-            Dim smStream As Stream = hrwrs.GetResponseStream
+            Dim request As HttpWebRequest = HttpWebRequest.Create(strURL)
+            Dim response As HttpWebResponse = request.GetResponse
+            Dim smStream As Stream = response.GetResponseStream
 
             ' -1 when the server sends no length
-            progress.Maximum = Math.Max(hrwrs.ContentLength, 0)
+            progress.Maximum = Math.Max(response.ContentLength, 0)
 
             ' The download goes to a file beside the program, which replaces it only once complete
             Dim strmOutput As New FileStream(outputFile & ".download", FileMode.Create)
             Dim fileWriter As New BinaryWriter(strmOutput)
 
-            Dim totlen As Integer = 0
+            Dim bytesRead As Integer = 0
             Do
-                totlen = smStream.Read(dataBuffer, 0, 4096)
-                progress.Value = Math.Min(progress.Value + totlen, progress.Maximum)
-                If totlen > 0 Then
-                    fileWriter.Write(dataBuffer, 0, totlen)
+                bytesRead = smStream.Read(dataBuffer, 0, 4096)
+                progress.Value = Math.Min(progress.Value + bytesRead, progress.Maximum)
+                If bytesRead > 0 Then
+                    fileWriter.Write(dataBuffer, 0, bytesRead)
                 End If
                 Application.DoEvents()
-            Loop While totlen > 0
+            Loop While bytesRead > 0
 
             fileWriter.Close()
-            hrwrs.Close()
+            response.Close()
             If File.Exists(outputFile) Then File.Delete(outputFile)
             File.Move(outputFile & ".download", outputFile)
 
