@@ -368,7 +368,7 @@ Namespace Global.Mono.WebKit
         Public Sub Write(text As String) Implements IDocument.Write
             If D.Body IsNot Nothing Then D.Body.InnerHtml &= text
         End Sub
-        Public Function GetHashCode2() As Integer Implements IDocument.GetHashCode
+        Public Function IDocument_GetHashCode() As Integer Implements IDocument.GetHashCode
             Return GetHashCode()
         End Function
 
@@ -540,7 +540,7 @@ Namespace Global.Mono.WebKit
         Public Function GetElementsByTagName(name As String) As IElementCollection Implements IElement.GetElementsByTagName
             Return P.List(E.GetElementsByTagName(name))
         End Function
-        Public Function GetHashCode2() As Integer Implements IElement.GetHashCode
+        Public Function IElement_GetHashCode() As Integer Implements IElement.GetHashCode
             Return GetHashCode()
         End Function
         Public Sub Blur() Implements IElement.Blur
