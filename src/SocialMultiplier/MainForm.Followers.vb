@@ -13,7 +13,7 @@ Partial Public Class MainForm
     Private Function FollowBoardFollowers(ByRef wb As Object, schedule As GlobalFunctions.PinterestSchedule, board As GlobalFunctions.PinterestBoard, totalfollows As Integer, ByRef cancelled As Boolean, Optional ByVal lvi As ListViewItem = Nothing) As Integer
         Dim account As String
         Dim limitreached As Boolean = False
-        Dim hourcount As Integer = 0
+        Dim followsthishour As Integer = 0
         Dim counthour As Integer = 0
         Dim countday As Integer = 0
         ' Names already handled in this call, keyed by display name, so rescans after "load more"
@@ -116,30 +116,30 @@ Partial Public Class MainForm
                                     ' for every user card, so the count also rolls over mid-run.
                                     If Not g_settings.ContainsKey(lastdatematch) Then
                                         'First time this account is being used. Set date to today
-                                        hourcount = 0
+                                        followsthishour = 0
                                         counthour = Now.Hour
                                         countday = Now.DayOfYear
                                     Else
                                         If g_settings.Item(lastdatematch) <> Now.DayOfYear Then
                                             'The date value differs from when this user was last loaded. Reset values
-                                            hourcount = 0
+                                            followsthishour = 0
                                             counthour = Now.Hour
                                             countday = Now.DayOfYear
                                         Else
                                             If Not g_settings.ContainsKey(lasthourmatch) Then
-                                                hourcount = 0
+                                                followsthishour = 0
                                                 counthour = Now.Hour
                                                 countday = Now.DayOfYear
                                             Else
                                                 'same day, get the last value for the hour count
                                                 If g_settings.Item(lasthourmatch) <> Now.Hour Then
-                                                    hourcount = 0
+                                                    followsthishour = 0
                                                     counthour = Now.Hour
                                                     countday = Now.DayOfYear
                                                 Else
                                                     'Same hour, get the last value for the totals
                                                     counthour = g_settings.Item(lasthourmatch)
-                                                    hourcount = g_settings.Item(lasthourcountmatch)
+                                                    followsthishour = g_settings.Item(lasthourcountmatch)
                                                     countday = g_settings.Item(lastdatematch)
                                                 End If
                                             End If
@@ -162,16 +162,16 @@ Partial Public Class MainForm
                                     End If
 
                                     If g_settings.ContainsKey(lasthourcountmatch) Then
-                                        g_settings.Item(lasthourcountmatch) = hourcount
+                                        g_settings.Item(lasthourcountmatch) = followsthishour
                                     Else
-                                        g_settings.Add(lasthourcountmatch, hourcount)
+                                        g_settings.Add(lasthourcountmatch, followsthishour)
                                     End If
 
                                     g_settings.Item(lasthourmatch) = Now.Hour
                                     SaveSettings()
 
                                     'Check if max follows for account have been reached
-                                    If hourcount >= g_settings.Item("PinterestMaxFollows") Then
+                                    If followsthishour >= g_settings.Item("PinterestMaxFollows") Then
                                         ShowStatus("(" & account & ") " & "Max follows reached for this hour [" & g_settings.Item("PinterestMaxFollows") & "]", False)
                                         Me.btnPinterestFollow.Text = "Follow Board Followers"
                                         cancelled = True
@@ -182,7 +182,7 @@ Partial Public Class MainForm
 
                                     'Check for turing test
                                     If wb.Document.Body.InnerHTML.IndexOf("We've had to block actions (following) from your area because of suspicious activity.") > -1 OrElse wb.Document.Body.InnerHTML.IndexOf("You've hit a block (following) we have in place to combat spam.") > -1 Then
-                                        ShowStatus("(" & account & ") " & "Pinterest has blocked following from your IP (usually temporary) [" & hourcount.ToString & " follows]", False)
+                                        ShowStatus("(" & account & ") " & "Pinterest has blocked following from your IP (usually temporary) [" & followsthishour.ToString & " follows]", False)
                                         Me.btnPinterestFollow.Text = "Follow Board Followers"
                                         Wait(5)
                                         cancelled = True
@@ -192,7 +192,7 @@ Partial Public Class MainForm
                                     ' A separate message meaning the account needs more followers
                                     ' before it may follow more; this also ends the run.
                                     If wb.Document.Body.InnerHTML.IndexOf("You've reached your following limit.") > -1 Then
-                                        ShowStatus("(" & account & ") " & "Pinterest has blocked you from following until you have more followers [" & hourcount.ToString & " follows]", False)
+                                        ShowStatus("(" & account & ") " & "Pinterest has blocked you from following until you have more followers [" & followsthishour.ToString & " follows]", False)
                                         Me.btnPinterestFollow.Text = "Follow Board Followers"
                                         Wait(5)
                                         cancelled = True
@@ -229,17 +229,17 @@ Partial Public Class MainForm
                                                 ' text differs, are left alone.
                                                 If hel.GetAttribute("className").IndexOf("UserFollowButton") > -1 And (hel.InnerText.Trim = "Follow") Then
                                                     hel.InvokeMember("click")
-                                                    hourcount = hourcount + 1
+                                                    followsthishour = followsthishour + 1
                                                     followingcount = followingcount + 1
                                                     totalfollows = totalfollows + 1
 
                                                     ' The hourly count is saved after every click, so a
                                                     ' crash or cancel keeps the cap accurate across
                                                     ' runs.
-                                                    g_settings.Item(lasthourcountmatch) = hourcount
+                                                    g_settings.Item(lasthourcountmatch) = followsthishour
                                                     SaveSettings()
 
-                                                    ShowStatus("(" & account & ") " & "Following " & username & " [" & hourcount & " this hour] ...", False)
+                                                    ShowStatus("(" & account & ") " & "Following " & username & " [" & followsthishour & " this hour] ...", False)
 
                                                     ' One-second pause between follow clicks.
                                                     Wait(1)
