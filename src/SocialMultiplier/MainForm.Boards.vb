@@ -83,9 +83,7 @@ Partial Public Class MainForm
                                     'add it to the list
                                     For Each child As HtmlElement In elem.GetElementsByTagName("span")
                                         If child.GetAttribute("className") = "boardPinCount" Then
-                                            'pins.... its in the simplest format, just a number, but it can be like 21k
-                                            Dim pinstring As String = child.InnerText.Trim.Replace(",", "").Replace(" ", "").Replace("følgere", "").Replace("Pins", "")
-                                            newboard.pins = Val(pinstring) * If(pinstring.EndsWith("k"), 1000, 1)
+                                            newboard.pins = PinCount(child.InnerText)
                                         End If
                                     Next
 
@@ -178,24 +176,9 @@ Partial Public Class MainForm
                                 'add it to the list
                                 For Each e As HtmlElement In elem.GetElementsByTagName("span")
                                     If e.GetAttribute("className") = "boardPinCount" Then
-                                        'pins.... its in the simplest format, just a number, but it can be like 21k
-                                        Dim pinstring As String = e.InnerText.Trim.Replace(",", "").Replace(" ", "").Replace("følgere", "")
-                                        ' Pin counts end with a unit after stripping: "21k Pins"
-                                        ' becomes "21kPins" and "21k" stays "21k"; both lose the
-                                        ' unit and are multiplied to 21000, while "1,234 Pins"
-                                        ' becomes "1234Pins" and then "1234".
-                                        If pinstring.EndsWith("kPins") Or pinstring.EndsWith("k") Then
-                                            pinstring = pinstring.Replace("Pins", "").Replace("k", "")
-                                            ' The product is stored back into the String variable,
-                                            ' so Val below converts "21000" again.
-                                            pinstring = Val(pinstring) * 1000
-                                        ElseIf pinstring.EndsWith("Pins") Then
-                                            pinstring = pinstring.Replace("Pins", "")
-                                        End If
                                         ' A board whose span has no boardPinCount class keeps its
-                                        ' default pins value; a unit word left after the number
-                                        ' is ignored.
-                                        newboard.pins = Val(pinstring)
+                                        ' default pins value.
+                                        newboard.pins = PinCount(e.InnerText)
                                     End If
                                 Next
                                 ' Boards are collected in page order, and each URL appears only
@@ -223,6 +206,16 @@ Partial Public Class MainForm
         End If
 
         Return boards
+    End Function
+
+    ''' <summary>
+    ''' A board's pin count as the search shows it: "1,234 Pins" gives 1234 and "21k Pins" or
+    ''' "21k" gives 21000; a unit word left after the number is ignored.
+    ''' </summary>
+    Private Function PinCount(ByVal text As String) As Integer
+        'pins.... its in the simplest format, just a number, but it can be like 21k
+        Dim pinstring As String = text.Trim.Replace(",", "").Replace(" ", "").Replace("følgere", "").Replace("Pins", "")
+        Return Val(pinstring) * If(pinstring.EndsWith("k"), 1000, 1)
     End Function
 
     ''' <summary>
